@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports System.Text
 
-Public Class T503Telnet
+Partial Public Class T503Telnet
 
   Private remoteIPAddress As IPAddress
   Private ep As IPEndPoint
@@ -89,9 +89,9 @@ Public Class T503Telnet
     End Set
   End Property
 
-  Private DefaultIP As String = "192.168.2.1"
-  Private LineIP As String = "1.1.1.11"
-  Private PhoneIP As String = "1.1.1.12"
+  Private DefaultIP As String = My.Settings.Default.GSIP
+  Private LineIP As String = My.Settings.Default.BaseIP & "11"
+  Private PhoneIP As String = My.Settings.Default.BaseIP & "12"
   Private DefaultPass As String = "admin"
   Private PgmPass As String = "DEVICE_PASSWORD"
 

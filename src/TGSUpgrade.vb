@@ -5,9 +5,9 @@ Public Class TGSUpgrade
     ''' Devices download firmware from ServerIP, so it must be this PC's address on the adapter
     ''' network, where the local HTTP server runs.
     ''' </summary>
-    Const ServerIP As String = "203.0.113.250"
-    Const PhoneIP As String = "203.0.113.12"
-    Const LineIP As String = "203.0.113.11"
+    ReadOnly ServerIP As String = My.Settings.Default.BaseIP & "250"
+    ReadOnly PhoneIP As String = My.Settings.Default.BaseIP & "12"
+    ReadOnly LineIP As String = My.Settings.Default.BaseIP & "11"
     Const UpgradeVersion As String = "1.0.3.10"
 
     ''' <summary>

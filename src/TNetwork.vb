@@ -138,7 +138,7 @@ Public Class TNetwork
         IPnum2 = 12
         Listleft = 111
         Listright = 112
-        LeftList = "203.0.113."
+        LeftList = My.Settings.Default.BaseIP
         Dim i As Integer
 
         Try
@@ -166,6 +166,18 @@ Public Class TNetwork
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Pings telephone adapter number Index (0 the line unit, 1 the phone unit) and logs whether
+    ''' it answered.
+    ''' </summary>
+    Public Shared Sub ListenToTCPIPAddress(ByVal Index As Integer)
+        Dim IP As String = My.Settings.Default.BaseIP & (11 + Index).ToString
+        If My.Computer.Network.Ping(IP, 500) Then
+            TUtilZipLine24.Log.Add(IP & " answered" & vbCrLf)
+        Else
+            TUtilZipLine24.Log.Add(IP & " did not answer" & vbCrLf)
+        End If
+    End Sub
 #Region " This screen Add output "
     Public Delegate Sub AddCallback(ByVal [text] As String)
     ''' <summary>
@@ -192,12 +204,12 @@ Public Class TNetwork
     Private Sub TRG11_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles T11.Click, R11.Click
         ClearInfo()
         If T11.Checked Then
-            GetTelInfo("203.0.113.11")
+            GetTelInfo(My.Settings.Default.BaseIP & "11")
         Else
             NoTelInfo()
         End If
         If R11.Checked Then
-            GetRadioInfo("203.0.113.111")
+            GetRadioInfo(My.Settings.Default.BaseIP & "111")
         Else
             NoRadioInfo()
 
@@ -208,12 +220,12 @@ Public Class TNetwork
     Private Sub TRG12_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles T12.Click, R12.Click
         ClearInfo()
         If T12.Checked Then
-            GetTelInfo("203.0.113.12")
+            GetTelInfo(My.Settings.Default.BaseIP & "12")
         Else
             NoTelInfo()
         End If
         If R12.Checked Then
-            GetRadioInfo("203.0.113.112")
+            GetRadioInfo(My.Settings.Default.BaseIP & "112")
         Else
             NoRadioInfo()
 
@@ -310,7 +322,7 @@ Public Class TNetwork
         Private client As New System.Net.WebClient()
 
         ''' <summary>
-        ''' Device is the last octet, appended to "203.0.113.". Returns the 2 characters 56 past
+        ''' Device is the last octet, appended to the BaseIP setting. Returns the 2 characters 56 past
         ''' "IPAddr_d".
         ''' </summary>
         Default Property IPAddr_d(ByVal device) As Object
@@ -319,7 +331,7 @@ Public Class TNetwork
                 Dim addrPart As String
                 Dim FindLen As Integer = 56
                 Dim cplen As Integer = 2
-                Dim data As String = client.DownloadString("http://203.0.113." + device + ":1001/configuration_network.html")
+                Dim data As String = client.DownloadString("http://" + My.Settings.Default.BaseIP + device + ":1001/configuration_network.html")
                 Dim location As Integer = InStr(data, "IPAddr_d", CompareMethod.Text)
                 addrPart = Mid(data, location + FindLen, cplen)
                 Return addrPart
@@ -335,7 +347,7 @@ Public Class TNetwork
         Property HubEnabled(ByVal device) As Object
             Get
                 client.Credentials = New System.Net.NetworkCredential("admin", "<device-password>")
-                Dim data As String = client.DownloadString("http://203.0.113." + device + ":1001/configuration_network.html")
+                Dim data As String = client.DownloadString("http://" + My.Settings.Default.BaseIP + device + ":1001/configuration_network.html")
                 Dim natState As String
                 Dim FindLen As Integer = 20
                 Dim cplen As Integer = 7
@@ -361,7 +373,7 @@ Public Class TNetwork
                 Dim fnumOn As String
                 Dim FindLen As Integer = 9
                 Dim cplen As Integer = 1
-                Dim data As String = client.DownloadString("http://203.0.113." + device + ":1001/configuration_etc.html")
+                Dim data As String = client.DownloadString("http://" + My.Settings.Default.BaseIP + device + ":1001/configuration_etc.html")
                 Dim location As Integer = InStr(data, "width=70>", CompareMethod.Text)
                 fnumOn = Mid(data, location + FindLen, cplen)
                 If fnumOn = "9" Then
@@ -384,7 +396,7 @@ Public Class TNetwork
                 Dim reg As String
                 Dim FindLen As Integer = 28
                 Dim cplen As Integer = 1
-                Dim data As String = client.DownloadString("http://203.0.113." + device + ":1001/configuration_sip.html")
+                Dim data As String = client.DownloadString("http://" + My.Settings.Default.BaseIP + device + ":1001/configuration_sip.html")
                 Dim location As Integer = InStr(data, "name=""enableRegister""", CompareMethod.Text)
                 reg = Mid(data, location + FindLen, cplen)
                 If reg = "1" Then
@@ -407,7 +419,7 @@ Public Class TNetwork
                 Dim fax As String
                 Dim FindLen As Integer = 37
                 Dim cplen As Integer = 1
-                Dim data As String = client.DownloadString("http://203.0.113." + device + ":1001/configuration_sip.html")
+                Dim data As String = client.DownloadString("http://" + My.Settings.Default.BaseIP + device + ":1001/configuration_sip.html")
                 Dim location As Integer = InStr(data, "name=""useFax""", CompareMethod.Text)
                 fax = Mid(data, location + FindLen, cplen)
                 If fax = "0" Then

@@ -11,10 +11,10 @@ Public Class TProgram
 
     Const PingTimeout As Integer = 100
     Const CompexHostIP As String = "192.168.168.250"
-    Const CompexIP As String = "192.168.168.1"
+    ReadOnly CompexIP As String = My.Settings.Default.CompexIP
     Const CompexFactoryIP As String = "http://192.168.168.1"
-    Const ConfigHostIP As String = "1.1.1.250"
-    Const BaseIP As String = "1.1.1."
+    ReadOnly ConfigHostIP As String = My.Settings.Default.BaseIP & "250"
+    ReadOnly BaseIP As String = My.Settings.Default.BaseIP
     Const Subnet As String = "255.255.255.0"
 
     Const CompexUser As String = "admin"
@@ -274,9 +274,9 @@ Public Class TProgram
 
             Dim Device As String
             If User.Device = FirstPhone Then
-                Device = "1.1.1.111"
+                Device = BaseIP & "111"
             Else
-                Device = "1.1.1.112"
+                Device = BaseIP & "112"
             End If
             Compex.Upload(RadioIP, Device)
             Compex.Reboot(RadioIP, Device)
@@ -285,7 +285,7 @@ Public Class TProgram
             RadioIP = Compex.IP
             Compex.Login(RadioIP, RadioPassword)
             ' there is no groupid in a fresh 2.3 image
-            Compex.SetGroupID(RadioIP) = User.GroupID
+            Compex.ESSID(RadioIP) = User.GroupID
             Compex.Reboot(RadioIP, Device)
 
             RadioIP = Compex.IP

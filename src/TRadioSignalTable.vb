@@ -76,10 +76,10 @@ Public Class TRadioSignalTable
     Public Sub msCountDown(ByVal interval)
         Dim Later As Double
         Dim ThisSecond As Double
-        ThisSecond = Timer
+        ThisSecond = DateAndTime.Timer
         Later = ThisSecond + interval / 1000
-        While Timer < Later 'Counting
-            If Timer > ThisSecond + 1 Then
+        While DateAndTime.Timer < Later 'Counting
+            If DateAndTime.Timer > ThisSecond + 1 Then
                 ThisSecond = ThisSecond + 1
             End If
         End While
@@ -472,7 +472,7 @@ Public Class TRadioSignalTable
         Try
             mPingAddresses = New List(Of String)
             For i As Integer = 11 To 12
-                mPingAddresses.Add("1.1.1.1" & i.ToString)
+                mPingAddresses.Add(My.Settings.Default.BaseIP & "1" & i.ToString)
             Next i
             AllPingsDone = False
             For Each PingAddress As String In mPingAddresses

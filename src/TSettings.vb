@@ -12,7 +12,7 @@ Public Class TSettings
 
     Private Sub SetPhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetPhone.Click
         Dim Telnet As New T503Telnet
-        Dim IP As String = "203.0.113.12"
+        Dim IP As String = My.Settings.Default.BaseIP & "12"
 
         TUtilZipLine24.Log.Add(">Set Phone" & vbCrLf)
         Cursor.Current = Cursors.AppStarting
@@ -47,7 +47,7 @@ Public Class TSettings
     End Sub
     Public Sub GetPhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetPhone.Click
         Dim Telnet As New T503Telnet
-        Dim IP As String = "203.0.113.12"
+        Dim IP As String = My.Settings.Default.BaseIP & "12"
 
         TUtilZipLine24.Log.Add(">Get Phone" & vbCrLf)
         ' The labels are cleared first so that a failed ping leaves them blank instead of showing
@@ -84,7 +84,7 @@ Public Class TSettings
     End Sub
     Private Sub SetLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetLine.Click
         Dim Telnet As New T503Telnet
-        Dim IP As String = "203.0.113.11"
+        Dim IP As String = My.Settings.Default.BaseIP & "11"
 
         TUtilZipLine24.Log.Add(">Set Line" & vbCrLf)
         Cursor.Current = Cursors.AppStarting
@@ -116,7 +116,7 @@ Public Class TSettings
 
     Private Sub GetLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetLine.Click
         Dim Telnet As New T503Telnet
-        Dim IP As String = "203.0.113.11"
+        Dim IP As String = My.Settings.Default.BaseIP & "11"
 
         TUtilZipLine24.Log.Add(">Get Line" & vbCrLf)
         LineRXGainGet.Text = Nothing
@@ -155,7 +155,7 @@ Public Class TSettings
     Private Sub SetRadio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetRadio.Click
         Dim ZipLine As New TCompexZipLine
         Dim CChannel As String
-        Dim IP As String = "203.0.113.111"
+        Dim IP As String = My.Settings.Default.BaseIP & "111"
 
         TUtilZipLine24.Log.Add(">Set Radio/Channel" & vbCrLf)
         Cursor.Current = Cursors.AppStarting
@@ -184,7 +184,7 @@ Public Class TSettings
     End Sub
     Private Sub GetRadio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetRadio.Click
         Dim ZipLine As New TCompexZipLine
-        Dim IP As String = "203.0.113.111"
+        Dim IP As String = My.Settings.Default.BaseIP & "111"
 
         TUtilZipLine24.Log.Add(">Get Radio/Channel" & vbCrLf)
         RadioChannelGet.Text = Nothing

@@ -50,33 +50,33 @@ Public Class TTemp
         ' A reply on this address shows the line side as "Default" and clears NetworkOK. The
         ' 1.1.1.x pings are then skipped. The phone side is checked only when the line side does
         ' not answer.
-        If My.Computer.Network.Ping("192.168.168.1", 100) Then
+        If My.Computer.Network.Ping(My.Settings.Default.CompexIP, 100) Then
             LineTel.Checked = False
             LineTel.Text = "Default"
             LineRadio.Checked = False
             NetworkOK = False
-        ElseIf My.Computer.Network.Ping("192.168.2.1", 100) Then
+        ElseIf My.Computer.Network.Ping(My.Settings.Default.GSIP, 100) Then
             PhoneTel.Checked = False
             PhoneTel.Text = "Default"
             PhoneRadio.Checked = False
             NetworkOK = False
         Else
-            If My.Computer.Network.Ping("1.1.1.11", 100) Then
+            If My.Computer.Network.Ping(My.Settings.Default.BaseIP & "11", 100) Then
                 LineTel.Checked = True
             Else
                 LineTel.Checked = False
             End If
-            If My.Computer.Network.Ping("1.1.1.111", 100) Then
+            If My.Computer.Network.Ping(My.Settings.Default.BaseIP & "111", 100) Then
                 LineRadio.Checked = True
             Else
                 LineRadio.Checked = False
             End If
-            If My.Computer.Network.Ping("1.1.1.12", 100) Then
+            If My.Computer.Network.Ping(My.Settings.Default.BaseIP & "12", 100) Then
                 PhoneTel.Checked = True
             Else
                 PhoneTel.Checked = False
             End If
-            If My.Computer.Network.Ping("1.1.1.112", 100) Then
+            If My.Computer.Network.Ping(My.Settings.Default.BaseIP & "112", 100) Then
                 PhoneRadio.Checked = True
             Else
                 PhoneRadio.Checked = False
@@ -93,7 +93,7 @@ Public Class TTemp
 
     End Sub
     Private Sub Log_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        TLog.Show()
+        TUtilZipLine24.Log.Show()
     End Sub
     Private Sub Once_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
@@ -105,19 +105,19 @@ Public Class TTemp
 
         If NetworkOK Then
 
-            Radio.Login("1.1.1.111", "RADIO_PASSWORD_PLACEHOLDER")
-            Radio.Login("1.1.1.112", "RADIO_PASSWORD_PLACEHOLDER")
+            Radio.Login(My.Settings.Default.BaseIP & "111", "RADIO_PASSWORD_PLACEHOLDER")
+            Radio.Login(My.Settings.Default.BaseIP & "112", "RADIO_PASSWORD_PLACEHOLDER")
 
             TUtilZipLine24.Log.Add("Line" & vbTab & "Phone" & vbCrLf)
             TUtilZipLine24.Log.Add("RSSI" & vbTab & "RSSI" & vbCrLf)
 
-            TStr = Radio.GetAPStatisticsReply("1.1.1.111")
+            TStr = Radio.GetAPStatisticsReply(My.Settings.Default.BaseIP & "111")
             TStr = APStats.SS(TStr)
             LineRSSI.Text = TStr
             LineBar.Level = TStr
             TUtilZipLine24.Log.Add(TStr & vbTab & vbTab)
 
-            TStr = Radio.GetClientInfoReply("1.1.1.112")
+            TStr = Radio.GetClientInfoReply(My.Settings.Default.BaseIP & "112")
             TStr = ClientStats.RSSI(TStr)
             PhoneRSSI.Text = TStr
             PhoneBar.Level = TStr
@@ -165,26 +165,26 @@ Public Class TTemp
 
         ' Each device is pinged once, with a 100 ms timeout. Only devices that answer here are
         ' polled in the loop, and they stay polled even if they stop answering later.
-        If My.Computer.Network.Ping("1.1.1.11", 100) Then
+        If My.Computer.Network.Ping(My.Settings.Default.BaseIP & "11", 100) Then
             Tel.ConnectLine()
             LineTELEPHONYReady = True
         Else
             LineTELEPHONYReady = False
         End If
-        If My.Computer.Network.Ping("1.1.1.111", 100) Then
-            Radio.Login("1.1.1.111", "RADIO_PASSWORD_PLACEHOLDER")
+        If My.Computer.Network.Ping(My.Settings.Default.BaseIP & "111", 100) Then
+            Radio.Login(My.Settings.Default.BaseIP & "111", "RADIO_PASSWORD_PLACEHOLDER")
             LineRADIOReady = True
         Else
             LineRADIOReady = False
         End If
-        If My.Computer.Network.Ping("1.1.1.12", 100) Then
+        If My.Computer.Network.Ping(My.Settings.Default.BaseIP & "12", 100) Then
             Tel.ConnectPhone()
             PhoneTELEPHONYReady = True
         Else
             PhoneTELEPHONYReady = False
         End If
-        If My.Computer.Network.Ping("1.1.1.112", 100) Then
-            Radio.Login("1.1.1.112", "RADIO_PASSWORD_PLACEHOLDER")
+        If My.Computer.Network.Ping(My.Settings.Default.BaseIP & "112", 100) Then
+            Radio.Login(My.Settings.Default.BaseIP & "112", "RADIO_PASSWORD_PLACEHOLDER")
             PhoneRADIOReady = True
         Else
             PhoneRADIOReady = False
@@ -198,7 +198,7 @@ Public Class TTemp
         While TStop = False
 
             If LineRADIOReady Then
-                TStr = Radio.GetAPStatisticsReply("1.1.1.111")
+                TStr = Radio.GetAPStatisticsReply(My.Settings.Default.BaseIP & "111")
                 TStr = APStats.SS(TStr)
                 LineRSSI.Text = TStr
                 ' The reply string is converted to Integer here. A reply that is not numeric
@@ -218,7 +218,7 @@ Public Class TTemp
             End If
 
             If PhoneRADIOReady Then
-                TStr = Radio.GetClientInfoReply("1.1.1.112")
+                TStr = Radio.GetClientInfoReply(My.Settings.Default.BaseIP & "112")
                 TStr = ClientStats.RSSI(TStr)
                 PhoneRSSI.Text = TStr
                 RadioRSSI = TStr

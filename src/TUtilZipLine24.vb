@@ -9,11 +9,11 @@ Public Class TUtilZipLine24
     Const ValmezoLogPass As String = "CHANGE_ME"
 
     Const CompexHostIP As String = "192.168.168.250"
-    Const CompexIP As String = "192.168.168.1"
+    ReadOnly CompexIP As String = My.Settings.Default.CompexIP
     Const CompexFactoryIP As String = "http://192.168.168.1"
     Const GSHostIP As String = "192.168.2.250"
-    Const ConfigHostIP As String = "1.1.1.250"
-    Const BaseIP As String = "1.1.1."
+    ReadOnly ConfigHostIP As String = My.Settings.Default.BaseIP & "250"
+    ReadOnly BaseIP As String = My.Settings.Default.BaseIP
     Const Subnet As String = "255.255.255.0"
 
     Public ProgramName As String = My.Application.Info.Title

@@ -21,9 +21,9 @@ Public Class TZipLineGrandstreamHT503Telnet
     Shared LineSocket As Socket
     Shared PhoneSocket As Socket
 
-    Dim DefaultIP As String = "192.168.2.1"
-    Dim LineIP As String = "1.1.1.11"
-    Dim PhoneIP As String = "1.1.1.12"
+    Dim DefaultIP As String = My.Settings.Default.GSIP
+    Dim LineIP As String = My.Settings.Default.BaseIP & "11"
+    Dim PhoneIP As String = My.Settings.Default.BaseIP & "12"
 
     Dim DefaultPass As String = "admin"
     Dim PgmPass As String = "<device-password>"

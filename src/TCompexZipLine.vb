@@ -7,18 +7,15 @@ Imports System.Text.RegularExpressions
 ''' Talks to each radio unit through its web admin pages. Every request uses a fresh WebClient that
 ''' is disposed afterwards, and progress and raw replies go to TUtilZipLine24.Log.
 ''' </summary>
-Public Class TCZ
+Public Class TCompexZipLine
 
-    Private Const IPPrefix As String = "http://1.1.1."
-    Private Const IP11 As String = "http://1.1.1.111"
-    Private Const IP12 As String = "http://1.1.1.112"
     ''' <summary>
     ''' These are the three addresses the IP property probes: the unit's factory default, then the
     ''' two fixed link-end addresses.
     ''' </summary>
-    Private Const DefaultIP As String = "192.168.168.1"
-    Private Const LineIP As String = "1.1.1.111"
-    Private Const PhoneIP As String = "1.1.1.112"
+    Private ReadOnly DefaultIP As String = My.Settings.Default.CompexIP
+    Private ReadOnly LineIP As String = My.Settings.Default.BaseIP & "111"
+    Private ReadOnly PhoneIP As String = My.Settings.Default.BaseIP & "112"
     Private Const Subnet As String = "255.255.255.0"
     Dim utf As New System.Text.UTF8Encoding
 
@@ -198,7 +195,7 @@ Public Class TCZ
 
     End Sub
 
-    Public Sub Upload(ByVal IPAddress)
+    Public Sub Upload(ByVal RadioIP, ByVal IPAddress)
         Dim WebClient As WebClient = New WebClient()
         Dim PostValues As NameValueCollection = New NameValueCollection()
 
@@ -213,7 +210,7 @@ Public Class TCZ
                 PostValues.Clear()
                 PostValues.Add("RESTORE", "Restore")
 
-                Dim responseArray As Byte() = WebClient.UploadFile("http://192.168.168.1/form/restore", "post", "C:\\" + IPAddress + ".cfg")
+                Dim responseArray As Byte() = WebClient.UploadFile("http://" + DefaultIP + "/form/restore", "post", "C:\\" + IPAddress + ".cfg")
                 TUtilZipLine24.Log.Add(System.Text.Encoding.ASCII.GetString(responseArray) + vbCrLf)
             Else
                 TUtilZipLine24.Log.Add("Ping not returned" & vbCrLf)
@@ -279,7 +276,7 @@ Public Class TCZ
     ''' The getter reads the ESSID from the sysinfo page by chaining searches. Each search starts
     ''' where the previous one landed.
     ''' </summary>
-    Public Property ESSID(ByVal IPAddress)
+    Default Public Property ESSID(ByVal IPAddress)
 
         Get
             Dim Start As Integer
@@ -342,7 +339,7 @@ Public Class TCZ
         End Set
     End Property
 
-    Public Property Password
+    Public Property Password(ByVal IPAddress)
 
 
         Get
@@ -350,14 +347,25 @@ Public Class TCZ
         End Get
 
         Set(ByVal value)
+            Dim wClient As WebClient = New WebClient()
+            Dim PostValues As NameValueCollection = New NameValueCollection()
 
+            TUtilZipLine24.Log.Add(">Password" + IPAddress + vbCrLf)
+            Try
+                PostValues.Add("PASSWORD", value)
+                TUtilZipLine24.Log.Add(utf.GetString(wClient.UploadValues("http://" + IPAddress + "/form/password", "post", PostValues)))
+            Catch ex As Exception
+                TUtilZipLine24.Log.Add("Password Error: " + ex.Message + vbCrLf)
+            End Try
+            wClient.Dispose()
+            TUtilZipLine24.Log.Add("<Password" + vbCrLf)
         End Set
     End Property
 
     Public Property Channel24(ByVal device)
         Get
             Dim wClient3 As WebClient = New WebClient()
-            Dim IPStatisicsAnswer As String = wClient3.DownloadString("http://1.1.1.1" + device + "/form/sysinfo")
+            Dim IPStatisicsAnswer As String = wClient3.DownloadString("http://" + device + "/form/sysinfo")
             Dim Keyword As String
             Dim InstanceOf As Integer
             Dim Range As Integer
@@ -388,14 +396,26 @@ Public Class TCZ
         End Get
 
         Set(ByVal value)
-            MsgBox("Set Channel - Not Implemented")
+            Dim wClient As WebClient = New WebClient()
+            Dim PostValues As NameValueCollection = New NameValueCollection()
+
+            TUtilZipLine24.Log.Add(">Channel" + device + vbCrLf)
+            Try
+                ' Posted the way the ESSID setter posts the ESSID.
+                PostValues.Add("CHANNEL", value)
+                TUtilZipLine24.Log.Add(utf.GetString(wClient.UploadValues("http://" + device + "/form/wlanBasicApply", "post", PostValues)))
+            Catch ex As Exception
+                TUtilZipLine24.Log.Add("Channel Error: " + ex.Message + vbCrLf)
+            End Try
+            wClient.Dispose()
+            TUtilZipLine24.Log.Add("<Channel" + vbCrLf)
         End Set
     End Property
 
     Public Property Channel58(ByVal device)
         Get
             Dim wClient3 As WebClient = New WebClient()
-            Dim IPStatisicsAnswer As String = wClient3.DownloadString("http://1.1.1.1" + device + "/form/sysinfo")
+            Dim IPStatisicsAnswer As String = wClient3.DownloadString("http://" + My.Settings.Default.BaseIP + "1" + device + "/form/sysinfo")
             Dim Keyword As String
             Dim InstanceOf As Integer
             Dim Range As Integer
@@ -439,7 +459,7 @@ Public Class TCZ
         Try
 
             PageKey = "/form/sysinfo"
-            Answer = WebClient.DownloadString("http://" + "1.1.1.1" + IP + PageKey)
+            Answer = WebClient.DownloadString("http://" + My.Settings.Default.BaseIP + "1" + IP + PageKey)
             WebClient.Dispose()
             GetClientInfoReply = Answer
         Catch ex As Exception
@@ -467,7 +487,7 @@ Public Class TCZ
         Try
 
             PageKey = "/en/wlan/bssinfo.asp"
-            Answer = WebClient.DownloadString("http://" + "1.1.1.1" + IP + PageKey)
+            Answer = WebClient.DownloadString("http://" + My.Settings.Default.BaseIP + "1" + IP + PageKey)
             WebClient.Dispose()
             GetClientStatisticsReply = Answer
         Catch ex As Exception
@@ -703,7 +723,7 @@ Public Class TCZ
         Private radio As TCompexZipLine = New TCompexZipLine()
         Private i As Integer
 
-        Public Property RxMSDU(ByVal infostring) As String
+        Default Public Property RxMSDU(ByVal infostring) As String
             Get
                 keystring = "Receive"
                 position = InStr(infostring, keystring, CompareMethod.Text)
@@ -952,7 +972,7 @@ Public Class TCZ
         Private offset As Integer
         Private keystring As String
 
-        Public Property MAC(ByVal station, ByVal infostring) As String
+        Default Public Property MAC(ByVal station, ByVal infostring) As String
             Get
                 ' The key is STA"," followed by the station number. For example, station 3 gives
                 ' the 7 characters STA","3.
@@ -1200,7 +1220,7 @@ Public Class TCZ
         Try
 
             PageKey = "/en/wlan/stalist.asp"
-            Answer = WebClient.DownloadString("http://" + "1.1.1.1" + IP + PageKey)
+            Answer = WebClient.DownloadString("http://" + My.Settings.Default.BaseIP + "1" + IP + PageKey)
             WebClient.Dispose()
             GetAPStatisticsReply = Answer
         Catch ex As Exception
