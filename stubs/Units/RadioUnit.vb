@@ -53,12 +53,15 @@ Public Class RadioUnit
                 Say(Name & ": ESSID " & Me("ESSID") & ", channel " & Me("Channel"))
             Case "/form/password"
                 Me("Password") = Form("PASSWORD")
-                Say(Name & ": password changed")
+                Say(Name & ": password set to " & Me("Password"))
             Case "/form/restore"
                 Dim Content As String = New String(Body)
-                Dim Boundary As String = Content.Substring(0, Content.IndexOf(vbCrLf))
-                Content = Content.Substring(Content.IndexOf(vbCrLf & vbCrLf) + 4)
-                Restored = Fields(Content.Substring(0, Content.IndexOf(vbCrLf & Boundary)).Replace(vbCrLf, "&").Replace(vbLf, "&"))
+                If Headers("Content-Type").Contains("boundary=") Then
+                    Dim Boundary As String = Content.Substring(0, Content.IndexOf(vbCrLf))
+                    Content = Content.Substring(Content.IndexOf(vbCrLf & vbCrLf) + 4)
+                    Content = Content.Substring(0, Content.IndexOf(vbCrLf & Boundary))
+                End If
+                Restored = Fields(Content.Replace(vbCrLf, "&").Replace(vbLf, "&"))
                 Say(Name & ": configuration file received, " & Restored.Count & " settings for the next boot")
             Case "/form/reboot"
                 AfterReply = Sub() Restart(AddressOf TakeRestored)
