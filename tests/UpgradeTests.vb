@@ -1,0 +1,70 @@
+Imports System.Net.Sockets
+
+''' <summary>
+''' Firmware upgrade: the local web server (THTTPServer, HTTPSession) and a unit that fetches from it.
+''' </summary>
+Public Class UpgradeTests
+
+    Public Sub New()
+        Loopback()
+        Directory.CreateDirectory("Data")
+        File.WriteAllText("Data\ht503base.bin", "1.0.3.10" & vbLf & "firmware")
+        File.WriteAllText("Data\index.htm", "index page")
+        ElleFen.THTTPServer.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Sends Request to this PC's web server and returns what comes back before it closes, or
+    ''' Nothing when it keeps silent.
+    ''' </summary>
+    Private Function Serve(ByVal Request As String) As String
+        Using Client As New TcpClient("127.0.0.250", 80)
+            Client.ReceiveTimeout = 3000
+            Dim Bytes As Byte() = Text.Encoding.ASCII.GetBytes(Request)
+            Client.GetStream().Write(Bytes, 0, Bytes.Length)
+            Try
+                Return New StreamReader(Client.GetStream()).ReadToEnd()
+            Catch ex As IOException
+                Return Nothing
+            End Try
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub UnitFetchesTheFirmwareAfterStartUpdateAndReboot()
+        Devices(PhoneTel)
+        Dim Telnet As New ElleFen.T503Telnet
+        Telnet.Connect("127.0.0.12")
+        Telnet.Config.Config()
+        Telnet.Config.StartUpdate("127.0.0.250")
+        Telnet.Config.Commit()
+        Telnet.Config.ExitConfig()
+        Telnet.Reboot("127.0.0.12")
+        Telnet.Connect("127.0.0.12")
+        Assert.Equal("1.0.3.10", Telnet.Status.Version)
+        Telnet.Disconnect()
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeStopsAtTheCurrentVersionAndWithoutAUnit()
+        Devices(LineTel)
+        Dim Upgrade As New ElleFen.TGSUpgrade
+        Part(Upgrade, "PhoneVersion").Text = "1.0.3.10"
+        Assert.Contains("Phone is at current version: 1.0.3.10", Answering(Sub() Click(Upgrade, "UpgradePhone_Click")))
+        Part(Upgrade, "PhoneVersion").Text = ""
+        Assert.Contains("No Phone Found!", Answering(Sub() Click(Upgrade, "UpgradePhone_Click")))
+    End Sub
+
+    <Fact>
+    Public Sub SessionServesTheDataFolderOnly()
+        Assert.EndsWith(vbCrLf & vbCrLf & "index page", Serve("GET / HTTP/1.0" & vbCrLf & vbCrLf))
+        Assert.EndsWith("firmware", Serve("GET /ht503base.bin HTTP/1.0" & vbCrLf & vbCrLf))
+        ' Not GET: the default page.
+        Assert.EndsWith("index page", Serve("POST /ht503base.bin HTTP/1.0" & vbCrLf & vbCrLf))
+        ' Outside the data folder: closed without an answer.
+        File.WriteAllText("secret.txt", "secret")
+        Assert.Equal("", Serve("GET /../../secret.txt HTTP/1.0" & vbCrLf & vbCrLf))
+        ' Blank: no answer.
+        Assert.Null(Serve(""))
+    End Sub
+End Class
