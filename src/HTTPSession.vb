@@ -61,8 +61,8 @@ Public Class HTTPSession
         Dim DefaultFile As String = "ht503base.bin"
 
         Try
-            ' A single Receive of whatever bytes are already queued; nothing is read after that.
-            numBytes = clientSocket.Receive(b, 0, clientSocket.Available, SocketFlags.None)
+            ' A single Receive, which waits for the request to arrive; nothing is read after that.
+            numBytes = clientSocket.Receive(b, 0, b.Length, SocketFlags.None)
             httpRequest = System.Text.Encoding.ASCII.GetString(b, 0, numBytes)
             TUtilZipLine24.Log.Add("HTTP Request: ")
 

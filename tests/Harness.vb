@@ -76,6 +76,10 @@ Public Module Harness
         Return Owner.GetType().GetField(Name, AnyMember).GetValue(Owner)
     End Function
 
+    Public Function Label(ByVal Owner As Object, ByVal Name As String) As String
+        Return Part(Owner, Name).Text
+    End Function
+
     ''' <summary>
     ''' Runs a form's event handler, Private or not, as its button would.
     ''' </summary>

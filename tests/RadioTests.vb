@@ -7,10 +7,6 @@ Public Class RadioTests
         Loopback()
     End Sub
 
-    Private Function Label(ByVal Owner As Object, ByVal Name As String) As String
-        Return Part(Owner, Name).Text
-    End Function
-
     <Fact>
     Public Sub InterrogateTicksTheUnitsAndShowsARowsInfo()
         Devices(LineTel, LineRadio, PhoneRadio.Replace("Channel=6", "Channel=11").Replace("ESSID=Link01", "ESSID=Link02"))

@@ -7,10 +7,6 @@ Public Class TelTests
         Loopback()
     End Sub
 
-    Private Function Label(ByVal Owner As Object, ByVal Name As String) As String
-        Return Part(Owner, Name).Text
-    End Function
-
     Private Function Key(ByVal Number As String) As String
         Dim Reply As String = ElleFen.T503Telnet.SendCommand("get " & Number & vbCrLf)
         Return Reply.Substring(Reply.IndexOf("=") + 1, Reply.IndexOf(vbCrLf) - Reply.IndexOf("=") - 1).Trim

@@ -7,6 +7,8 @@ Public Class UpgradeTests
 
     Public Sub New()
         Loopback()
+        ' A main window made on this thread, whose log the server's thread writes to.
+        MainForm().Dispose()
         Directory.CreateDirectory("Data")
         File.WriteAllText("Data\ht503base.bin", "1.0.3.10" & vbLf & "firmware")
         File.WriteAllText("Data\index.htm", "index page")
@@ -15,19 +17,27 @@ Public Class UpgradeTests
 
     ''' <summary>
     ''' Sends Request to this PC's web server and returns what comes back before it closes, or
-    ''' Nothing when it keeps silent.
+    ''' Nothing when it keeps silent. The session logs through the main window's log, so this thread
+    ''' keeps pumping messages meanwhile, as the program's waits do.
     ''' </summary>
     Private Function Serve(ByVal Request As String) As String
-        Using Client As New TcpClient("127.0.0.250", 80)
-            Client.ReceiveTimeout = 3000
-            Dim Bytes As Byte() = Text.Encoding.ASCII.GetBytes(Request)
-            Client.GetStream().Write(Bytes, 0, Bytes.Length)
-            Try
-                Return New StreamReader(Client.GetStream()).ReadToEnd()
-            Catch ex As IOException
-                Return Nothing
-            End Try
-        End Using
+        Dim Reply = Threading.Tasks.Task.Run(Function()
+                                                 Using Client As New TcpClient("127.0.0.250", 80)
+                                                     Client.ReceiveTimeout = 3000
+                                                     Dim Bytes As Byte() = Text.Encoding.ASCII.GetBytes(Request)
+                                                     Client.GetStream().Write(Bytes, 0, Bytes.Length)
+                                                     Client.Client.Shutdown(SocketShutdown.Send)
+                                                     Try
+                                                         Return New StreamReader(Client.GetStream()).ReadToEnd()
+                                                     Catch ex As IOException
+                                                         Return Nothing
+                                                     End Try
+                                                 End Using
+                                             End Function)
+        While Not Reply.IsCompleted
+            Application.DoEvents()
+        End While
+        Return Reply.Result
     End Function
 
     <Fact>
