@@ -347,20 +347,28 @@ Public Class TCompexZipLine
         End Get
 
         Set(ByVal value)
-            Dim wClient As WebClient = New WebClient()
-            Dim PostValues As NameValueCollection = New NameValueCollection()
-
-            TUtilZipLine24.Log.Add(">Password" + IPAddress + vbCrLf)
-            Try
-                PostValues.Add("PASSWORD", value)
-                TUtilZipLine24.Log.Add(utf.GetString(wClient.UploadValues("http://" + IPAddress + "/form/password", "post", PostValues)))
-            Catch ex As Exception
-                TUtilZipLine24.Log.Add("Password Error: " + ex.Message + vbCrLf)
-            End Try
-            wClient.Dispose()
-            TUtilZipLine24.Log.Add("<Password" + vbCrLf)
+            PostField(IPAddress, "/form/password", "PASSWORD", value)
         End Set
     End Property
+
+    ''' <summary>
+    ''' Posts one field to a form of the radio at IPAddress and logs the reply page, as the ESSID
+    ''' setter posts the ESSID.
+    ''' </summary>
+    Private Sub PostField(ByVal IPAddress, ByVal PageKey, ByVal Name, ByVal value)
+        Dim wClient As WebClient = New WebClient()
+        Dim PostValues As NameValueCollection = New NameValueCollection()
+
+        TUtilZipLine24.Log.Add(">" + Name + " " + IPAddress + vbCrLf)
+        Try
+            PostValues.Add(Name, value)
+            TUtilZipLine24.Log.Add(utf.GetString(wClient.UploadValues("http://" + IPAddress + PageKey, "post", PostValues)))
+        Catch ex As Exception
+            TUtilZipLine24.Log.Add(Name + " Error: " + ex.Message + vbCrLf)
+        End Try
+        wClient.Dispose()
+        TUtilZipLine24.Log.Add("<" + Name + vbCrLf)
+    End Sub
 
     Public Property Channel24(ByVal device)
         Get
@@ -396,19 +404,7 @@ Public Class TCompexZipLine
         End Get
 
         Set(ByVal value)
-            Dim wClient As WebClient = New WebClient()
-            Dim PostValues As NameValueCollection = New NameValueCollection()
-
-            TUtilZipLine24.Log.Add(">Channel" + device + vbCrLf)
-            Try
-                ' Posted the way the ESSID setter posts the ESSID.
-                PostValues.Add("CHANNEL", value)
-                TUtilZipLine24.Log.Add(utf.GetString(wClient.UploadValues("http://" + device + "/form/wlanBasicApply", "post", PostValues)))
-            Catch ex As Exception
-                TUtilZipLine24.Log.Add("Channel Error: " + ex.Message + vbCrLf)
-            End Try
-            wClient.Dispose()
-            TUtilZipLine24.Log.Add("<Channel" + vbCrLf)
+            PostField(device, "/form/wlanBasicApply", "CHANNEL", value)
         End Set
     End Property
 

@@ -52,7 +52,7 @@ Public Class TelUnit
                     Confirming = False
                     If Line = "y" Then
                         Answer = "Resetting to factory settings ..."
-                        AfterReply = Sub() Restart(AddressOf FactoryReset)
+                        AfterReply = Sub() Restart(AddressOf ForgetCommitted)
                     Else
                         Answer = "Reset cancelled"
                     End If
@@ -69,9 +69,7 @@ Public Class TelUnit
                             Working.Remove(Words(1))
                             Answer = "OK"
                         Case "commit"
-                            For Each Key As String In Saved().Keys
-                                State.Remove(Key)
-                            Next
+                            ForgetCommitted()
                             For Each Pair As KeyValuePair(Of String, String) In Working
                                 State(Pair.Key) = Pair.Value
                             Next
@@ -111,7 +109,10 @@ Public Class TelUnit
         Return Text & "FXO --  " & Me("Line").PadRight(10)
     End Function
 
-    Private Sub FactoryReset()
+    ''' <summary>
+    ''' Forgets the committed configuration, as a reset does; commit then writes the working one.
+    ''' </summary>
+    Private Sub ForgetCommitted()
         For Each Key As String In Saved().Keys
             State.Remove(Key)
         Next
@@ -123,18 +124,15 @@ Public Class TelUnit
     ''' </summary>
     Protected Overrides Sub AfterBoot()
         If Me("238") <> "0" OrElse Me("192") = "" Then Exit Sub
-        For Attempt As Integer = 1 To 5
-            Try
-                Dim Request As HttpWebRequest = WebRequest.Create("http://" & Me("192") & "/ht503base.bin")
-                Request.Timeout = 5000
-                Using Reader As New IO.StreamReader(Request.GetResponse().GetResponseStream())
-                    Me("Version") = Reader.ReadLine().Trim
-                End Using
-                Say(Name & ": firmware " & Me("Version") & " loaded from " & Me("192"))
-                Exit Sub
-            Catch ex As Exception
-                Say(Name & ": firmware download failed: " & ex.Message)
-            End Try
-        Next
+        Try
+            Dim Request As HttpWebRequest = WebRequest.Create("http://" & Me("192") & "/ht503base.bin")
+            Request.Timeout = 5000
+            Using Reader As New IO.StreamReader(Request.GetResponse().GetResponseStream())
+                Me("Version") = Reader.ReadLine().Trim
+            End Using
+            Say(Name & ": firmware " & Me("Version") & " loaded from " & Me("192"))
+        Catch ex As Exception
+            Say(Name & ": firmware download failed: " & ex.Message)
+        End Try
     End Sub
 End Class

@@ -97,7 +97,7 @@ Public MustInherit Class Unit
 
     Public Sub GoUp()
         Address = BootAddress()
-        Shell("ip addr add " & Address & "/32 dev lo")
+        Ip("addr add " & Address & "/32 dev lo")
         Listener = New TcpListener(IPAddress.Parse(Address), Port)
         Listener.Start()
         IsUp = True
@@ -117,7 +117,7 @@ Public MustInherit Class Unit
             Next
             Clients.Clear()
         End SyncLock
-        Shell("ip addr del " & Address & "/32 dev lo")
+        Ip("addr del " & Address & "/32 dev lo")
         Say(Name & ": down")
     End Sub
 
@@ -140,8 +140,8 @@ Public MustInherit Class Unit
     Protected Overridable Sub AfterBoot()
     End Sub
 
-    Private Sub Shell(ByVal Command As String)
-        Dim Info As New Diagnostics.ProcessStartInfo("ip", Command.Substring(3)) With {.UseShellExecute = False}
+    Private Sub Ip(ByVal Arguments As String)
+        Dim Info As New Diagnostics.ProcessStartInfo("ip", Arguments) With {.UseShellExecute = False}
         Diagnostics.Process.Start(Info).WaitForExit()
     End Sub
 
