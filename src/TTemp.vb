@@ -195,6 +195,7 @@ Public Class TTemp
 
         ' Runs on the UI thread until Stop sets TStop. Each pass writes one log row, but only
         ' ready devices add a column, so columns shift left when a device did not answer at Start.
+        ' Each pass ends by letting the form handle its messages, so a Stop click gets through.
         While TStop = False
 
             If LineRADIOReady Then
@@ -242,6 +243,7 @@ Public Class TTemp
             End If
 
             TUtilZipLine24.Log.Add(vbCrLf)
+            Application.DoEvents()
 
         End While
 

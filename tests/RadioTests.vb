@@ -41,7 +41,6 @@ Public Class RadioTests
 
     <Fact>
     Public Sub TTempShowsTheSignalsAndTheBarsFollowThem()
-        ' Stop is seen while the telephone adapters' status is read.
         Devices(LineTel, PhoneTel, LineRadio, PhoneRadio)
         Dim Temp As New ElleFen.TTemp
         Dim Stopper As New Timer With {.Interval = 8000}
@@ -53,6 +52,26 @@ Public Class RadioTests
         Dim LineBar As ElleFen.TBar = Part(Temp, "LineBar")
         Dim Offset As Integer = Part(LineBar, "PBack").Location.X
         Assert.Equal({42, 39, 45}, {LineBar.Level - Offset, LineBar.Min - Offset, LineBar.Max - Offset})
+    End Sub
+
+    <Fact>
+    Public Sub TTempStopEndsThePollingWithNoTelephoneAdapter()
+        Devices(LineRadio, PhoneRadio)
+        Dim Temp As New ElleFen.TTemp
+        Dim Stopped As Boolean
+        Dim Stopper As New Timer With {.Interval = 3000}
+        AddHandler Stopper.Tick, Sub()
+                                     Stopper.Stop()
+                                     Stopped = True
+                                     Click(Temp, "Stop_Click")
+                                 End Sub
+        Stopper.Start()
+        ' Ends a loop that lets no Stop click through, so the test fails rather than hangs.
+        Using Watchdog As New Threading.Timer(Sub(State) Temp.GetType().GetField("TStop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Temp, True), Nothing, 30000, Threading.Timeout.Infinite)
+            Click(Temp, "Start_Click")
+        End Using
+        Assert.True(Stopped, "Stop never got through")
+        Assert.Equal({"42", "38"}, {Label(Temp, "LineRSSI"), Label(Temp, "PhoneRSSI")})
     End Sub
 
     <Fact>
