@@ -257,7 +257,7 @@ Public Class TTemp
 
     ' Form
     Private Sub TTemp_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Closes the log window along with this form.
-        TLog.Close()
+        ' Hides the log window that Log shows along with this form; the main form goes on using it.
+        TUtilZipLine24.Log.Hide()
     End Sub
 End Class

@@ -75,6 +75,20 @@ Public Class RadioTests
     End Sub
 
     <Fact>
+    Public Sub TTempLogShowsTheMainLogAndClosingTTempHidesIt()
+        ' TTemp opened again shows the same log again.
+        For Each Temp In {New ElleFen.TTemp, New ElleFen.TTemp}
+            Temp.Show()
+            Click(Temp, "Log_Click")
+            Assert.True(MainForm().Log.Visible)
+            Temp.Close()
+            Assert.False(MainForm().Log.Visible)
+        Next
+        MainForm().Log.Add("After TTemp" & vbCrLf)
+        Assert.EndsWith("After TTemp" & vbCrLf, LogText())
+    End Sub
+
+    <Fact>
     Public Sub SettingsGetAndSetTheRadioChannel()
         Devices(LineRadio)
         Dim Settings As New ElleFen.TSettings
