@@ -33,8 +33,11 @@ Public Class HTTPSession
                 TUtilZipLine24.Log.Add("Client: " & ep.Address.ToString & ":" & ep.Port.ToString)
                 TUtilZipLine24.Log.Add("Server: " & lep.Address.ToString & ":" & lep.Port.ToString)
                 ' ProcessRequest takes no argument and reads the socket from the clientSocket
-                ' field.
-                Dim pThread As New Thread(AddressOf ProcessRequest)
+                ' field, so each connection gets a session of its own that the next Accept leaves
+                ' alone.
+                Dim Session As New HTTPSession(serverSocket)
+                Session.clientSocket = clientSocket
+                Dim pThread As New Thread(AddressOf Session.ProcessRequest)
                 pThread.Start()
             Catch err As Exception
 
@@ -75,11 +78,12 @@ Public Class HTTPSession
                 TUtilZipLine24.Log.Add("Tel Firmware: " & DefaultDir & vbCrLf)
 
                 ' The base firmware file must be present before any request is answered, including
-                ' requests for other files. If it is missing, a message box is shown and nothing
-                ' is sent.
+                ' requests for other files. If it is missing, a message box is shown and the
+                ' connection is closed with nothing sent.
                 If Not System.IO.File.Exists(DefaultDir & DefaultFile) Then
 
                     TUtilZipLine24.Log.Add("Cannot find " & DefaultDir & DefaultFile & vbCrLf)
+                    clientSocket.Close()
 
                     Beep()
                     MsgBox("Tel Firmware File Not Found", MsgBoxStyle.OkOnly, "Error")
@@ -133,6 +137,7 @@ Public Class HTTPSession
                 End If
             Else
                 TUtilZipLine24.Log.Add("HTTP Request is Blank" & vbCrLf)
+                clientSocket.Close()
             End If
 
         Catch err As Exception
@@ -153,15 +158,9 @@ Public Class HTTPSession
     ''' </summary>
     Private Sub sendHTMLResponse(ByVal httpRequest As String)
         Try
-            'Open a Filestream to read the requested file
-            Dim sr As New StreamReader(httpRequest, System.Text.Encoding.Default)
-
-            Dim fileContent As String = sr.ReadToEnd()
-            sr.Close()
-            sr = Nothing
-            ' Content-Length is taken from this array, so the header matches the bytes actually
-            ' sent.
-            Dim fileContentArray As Byte() = System.Text.Encoding.Default.GetBytes((fileContent))
+            ' The file's bytes as they are, firmware included. Content-Length is taken from this
+            ' array, so the header matches the bytes actually sent.
+            Dim fileContentArray As Byte() = File.ReadAllBytes(httpRequest)
 
             Dim htmlHeader As String = "HTTP/1.0 200 OK" & vbCrLf & _
                 "Server: WebServer 1.0" & vbCrLf & _

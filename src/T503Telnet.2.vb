@@ -132,7 +132,8 @@ Partial Public Class T503Telnet
 
     Try
       ' Two seconds lets the login banner arrive before it is read. An exception while reading
-      ' is swallowed, and the password is still sent.
+      ' is swallowed, and the password is still sent. After a full buffer the next read waits at
+      ' most TelnetWait for more, so a banner of exactly 256 bytes does not block.
       Wait(2)
       If tnSocket.Connected Then
         Do
@@ -140,7 +141,7 @@ Partial Public Class T503Telnet
                  RecvBytes.Length, _
                  SocketFlags.None)
           RecvString = RecvString & (Encoding.ASCII.GetString(RecvBytes, 0, NumBytes))
-        Loop While NumBytes = 256
+        Loop While NumBytes = 256 AndAlso tnSocket.Poll(TelnetWait * 1000, SelectMode.SelectRead)
         TUtilZipLine24.Log.Add(RecvString)
       End If
     Catch Exc As Exception
@@ -148,9 +149,8 @@ Partial Public Class T503Telnet
     End Try
 
     ' The default address gets the default password, and any other address gets the programmed
-    ' one. Parse above used the trimmed address, but this compares the untrimmed PIPAddress, so
-    ' surrounding spaces select the programmed password.
-    If PIPAddress = DefaultIP Then
+    ' one. Both this and Parse above take the trimmed address.
+    If PIPAddress.Trim = DefaultIP Then
       SendString = DefaultPass
     Else
       SendString = PgmPass
@@ -246,9 +246,9 @@ Partial Public Class T503Telnet
   ''' <summary>
   ''' Sends the text as given, so the caller must add vbCrLf. A batch of several "set" lines goes
   ''' out in one send, and their replies come back joined together. When the socket exists but is
-  ''' not connected, nothing is sent and the empty string is returned. Any exception returns 0,
-  ''' which the String return type turns into "0". That includes tnSocket still being Nothing
-  ''' before the first Connect.
+  ''' not connected, nothing is sent and the empty string is returned. Any exception, such as a
+  ''' dropped connection or tnSocket still being Nothing before the first Connect, goes on to the
+  ''' caller.
   ''' </summary>
   Public Shared Function SendCommand(ByVal command) As String
     RecvString = String.Empty
@@ -263,18 +263,19 @@ Partial Public Class T503Telnet
         ' and are read as the start of the next command's reply.
         Wait(0.5)
         ' RecvBytes(255) holds 256 bytes, so the loop stops at the first read shorter than a
-        ' full buffer. For example, a 600-byte reply is read as 256, 256 and 88 bytes.
+        ' full buffer. For example, a 600-byte reply is read as 256, 256 and 88 bytes. After a
+        ' full buffer it waits at most TelnetWait for more, so a 512-byte reply ends there.
         Do
           NumBytes = tnSocket.Receive(RecvBytes, _
                  RecvBytes.Length, _
                  SocketFlags.None)
           RecvString = RecvString & Encoding.ASCII.GetString(RecvBytes, 0, NumBytes)
-        Loop While NumBytes = 256
+        Loop While NumBytes = 256 AndAlso tnSocket.Poll(TelnetWait * 1000, SelectMode.SelectRead)
       End If
       TUtilZipLine24.Log.Add(RecvString)
       Return RecvString
     Catch Exc As Exception
-      Return 0
+      Throw
     End Try
   End Function
 
@@ -289,10 +290,10 @@ Partial Public Class T503Telnet
         Command = "status"
         SearchString = "Main -- "
         Current = SendCommand(Command & vbCrLf)
-        ' When "Main -- " is missing, IndexOf gives -1 and the slice starts at -1 + 8 = 7 in the
-        ' reply. If fewer than 11 characters follow the start, this throws, and the getter does
-        ' not catch it.
-        VersionString = Current.Substring(Current.IndexOf(SearchString) + SearchString.Length, 11)
+        ' A reply without "Main -- ", such as the empty one when not connected, has no version.
+        ' Mid takes up to 11 characters, fewer where the reply ends sooner.
+        If Current.IndexOf(SearchString) < 0 Then Return ""
+        VersionString = Mid(Current, Current.IndexOf(SearchString) + SearchString.Length + 1, 11)
         VersionString = VersionString.Trim
         Return VersionString
       End Get

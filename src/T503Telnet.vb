@@ -89,8 +89,7 @@ Partial Public Class T503Telnet
 
             IError = 18
             ' Buttons stay disabled until the whole sequence ends so no second command
-            ' interleaves. They are re-enabled only at the end of the Try, so after an exception
-            ' they remain disabled.
+            ' interleaves. Finally re-enables them, after an exception too.
             B501LoadAll.Enabled = False
             B503Ping.Enabled = False
             B501Get.Enabled = False
@@ -155,18 +154,10 @@ Partial Public Class T503Telnet
             IError = 50
             ' Error 7 - Close Progress
             TProgress.CStopWatch()
-            ' The progress form is closed before the buttons return.
-            TProgress.Close()
             M503Data.AppendText(NewLine)
             Sleep(1000)
 
             IError = 51
-            B501LoadAll.Enabled = True
-            B503Ping.Enabled = True
-            B501Get.Enabled = True
-            B501Store.Enabled = True
-            B501Up.Visible = True
-
             ' When FromEndOfProgram is 0 the sequence continues into B501Up_Click.
             If CLeoUser.FromEndOfProgram = 0 Then
                 B501Up_Click(Nothing, Nothing)
@@ -177,6 +168,14 @@ Partial Public Class T503Telnet
                      MessageBoxButtons.OK, MessageBoxIcon.Information, _
                      MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly, False)
 
+        Finally
+            ' The progress form is closed before the buttons return.
+            TProgress.Close()
+            B501LoadAll.Enabled = True
+            B503Ping.Enabled = True
+            B501Get.Enabled = True
+            B501Store.Enabled = True
+            B501Up.Visible = True
         End Try
     End Sub
 
@@ -222,17 +221,18 @@ Partial Public Class T503Telnet
             Sleep(1000)
 
             IError = 50
-            B501LoadAll.Enabled = True
-            B503Ping.Enabled = True
-            B501Get.Enabled = True
-            B501Store.Enabled = True
-            B501Up.Visible = True
 
         Catch Ex As Exception
             MessageBox.Show(Ex.Message, System.Reflection.MethodInfo.GetCurrentMethod.Name + IError.ToString, _
                      MessageBoxButtons.OK, MessageBoxIcon.Information, _
                      MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly, False)
 
+        Finally
+            B501LoadAll.Enabled = True
+            B503Ping.Enabled = True
+            B501Get.Enabled = True
+            B501Store.Enabled = True
+            B501Up.Visible = True
         End Try
 
     End Sub

@@ -111,9 +111,9 @@ Public Class TNetSet
 
         TUtilZipLine24.Log.Add("> Pick" & vbCrLf)
 
-        ' If no adapter matches, Index stays "0" and every later step acts on the configuration
-        ' with Index 0.
-        NetCfg.Index = "0"
+        ' If no adapter matches, or the query fails, Index stays "-1", which no configuration
+        ' has, so the later steps change no adapter.
+        NetCfg.Index = "-1"
 
         Try
             ' Pick Ethernet adapter on Local Area Connection
@@ -272,7 +272,8 @@ Public Class TNetSet
 
                 If objWMINAC.Item("Index") = NetCfg.Index Then
 
-                    If NetCfg.DHCPEnabled Or NetCfg.IPAddress(0) = "0.0.0.0" Then
+                    ' OrElse: a DHCP adapter may have no address stored at all.
+                    If NetCfg.DHCPEnabled OrElse NetCfg.IPAddress(0) = "0.0.0.0" Then
 
                         TUtilZipLine24.Log.Add("DHCP Enabled" & vbCrLf)
 
@@ -503,6 +504,7 @@ Public Class TNetSet
             If Not ((CurrentSubKey Is Nothing)) Then
                 ' If the value does not exist, .GetValue returns Nothing
                 KeyValue = CurrentSubKey.GetValue(ValueName)
+                CurrentSubKey.Close()
             End If
         Catch exc As Exception
             ' Catch any exception; probably the passed SubKey is invalid 

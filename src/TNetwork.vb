@@ -119,11 +119,15 @@ Public Class TNetwork
                     TNetwork.Device(IPnum).PingReply = False
                     TNetwork.Device(IPnum).PingTime = TripThyme
                 End If
+            Catch ex As Exception
+                ' A ping that completes with an error has no Reply: the unit counts as not answering.
+                TNetwork.Device(IPnum).PingReply = False
+                MsgBox("EXCEPTION - Ping Request Received " & ex.ToString)
+            Finally
+                ' Counted replies end the wait, failed ones too.
                 If ResponseCount = TotalPings Then
                     AllPingsDone = True
                 End If
-            Catch ex As Exception
-                MsgBox("EXCEPTION - Ping Request Received " & ex.ToString)
             End Try
         End Sub
     End Class

@@ -212,8 +212,8 @@ Public Class TProgram
 #Region "CONFIGURE"
 
     ''' <summary>
-    ''' Exceptions are logged and swallowed here, so Configure still goes on to the radio and still
-    ''' shows "Done!".
+    ''' Exceptions are logged and shown, as "No Tel Found!" is; Configure then goes on to the radio,
+    ''' as it does when no telephone adapter answers.
     ''' </summary>
     Private Sub ConfigTel()
 
@@ -241,6 +241,9 @@ Public Class TProgram
 
         Catch ex As Exception
             TUtilZipLine24.Log.Add("Tel Config " & ex.Message & vbCrLf)
+            Beep()
+            Progress.StopMarquee()
+            MsgBox("Tel Config failed: " & ex.Message, MsgBoxStyle.OkOnly, "Error")
         End Try
         TUtilZipLine24.Log.Add("<Tel Config" & vbCrLf)
     End Sub

@@ -495,10 +495,11 @@ Public Class TRadioSignalTable
     End Sub
     Public AllPingsDone As Boolean  'Async - add item
     Public Sub PingRequestCompleted(ByVal sender As Object, ByVal e As PingCompletedEventArgs) 'Async - new item
+        Dim Device As String = Nothing
         Try
-            Dim Device As String
             Dim RTT As String
-            Device = e.UserState.ToString.Substring(7, 2)
+            ' The address is BaseIP, "1" and the device number.
+            Device = e.UserState.ToString.Substring(My.Settings.Default.BaseIP.Length + 1, 2)
             RTT = e.Reply.RoundtripTime
             ' A timed-out ping also lands here. Its Reply has a non-success status and is logged
             ' as False.
@@ -514,14 +515,17 @@ Public Class TRadioSignalTable
                 Ping(Device).Enabled = False
                 AddToLog(e.UserState.ToString & " " & Device & " " & RTT & " False" & vbNewLine)
             End If
-            ' Only the reply for device 12 ends the wait in PingRequest. The reply for device 11
-            ' does not.
+        Catch ex As Exception
+            ' A ping that completes with an error has no Reply: the device counts as not answering.
+            Ping(Device).Returned = False
+            AddToLog("EXCEPTION - Ping Request Received " & ex.ToString)
+        Finally
+            ' Only the reply for device 12 ends the wait in PingRequest, a failed one too. The
+            ' reply for device 11 does not.
             If Device = "12" Then
                 AllPingsDone = True
                 Threading.Thread.Sleep(100)
             End If
-        Catch ex As Exception
-            AddToLog("EXCEPTION - Ping Request Received " & ex.ToString)
         End Try
     End Sub
     Private Sub DisplayPingInfo()

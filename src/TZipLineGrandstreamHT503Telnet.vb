@@ -33,7 +33,8 @@ Public Class TZipLineGrandstreamHT503Telnet
     Shared NumBytes As Integer = 0
     ''' <summary>
     ''' New Byte(255) holds indices 0 to 255, so it is 256 bytes. Every receive loop treats a read
-    ''' of exactly 256 bytes as "more to come" and a shorter read as the end of the reply.
+    ''' of exactly 256 bytes as "more to come", waiting at most TelnetWait for it, and a shorter
+    ''' read as the end of the reply.
     ''' </summary>
     Shared RecvBytes As Byte() = New [Byte](255) {}
     Shared SendBytes() As Byte
@@ -110,7 +111,7 @@ Public Class TZipLineGrandstreamHT503Telnet
                 Do
                     NumBytes = tnSocket.Receive(RecvBytes, RecvBytes.Length, SocketFlags.None)
                     RecvString += Encoding.ASCII.GetString(RecvBytes, 0, NumBytes)
-                Loop While NumBytes = 256
+                Loop While NumBytes = 256 AndAlso tnSocket.Poll(TelnetWait * 1000, SelectMode.SelectRead)
                 TUtilZipLine24.Log.Add(RecvString)
             End If
 
@@ -121,8 +122,8 @@ Public Class TZipLineGrandstreamHT503Telnet
         msWait(TelnetWait)
 
         ' Only the DefaultIP address logs in with DefaultPass. The line and phone addresses use
-        ' PgmPass.
-        If PIPAddress = DefaultIP Then
+        ' PgmPass. The address is compared trimmed, as it was parsed.
+        If PIPAddress.Trim() = DefaultIP Then
             Pass = DefaultPass
         Else
             Pass = PgmPass
@@ -158,7 +159,7 @@ Public Class TZipLineGrandstreamHT503Telnet
                 Do
                     NumBytes = LineSocket.Receive(RecvBytes, RecvBytes.Length, SocketFlags.None)
                     RecvString += Encoding.ASCII.GetString(RecvBytes, 0, NumBytes)
-                Loop While NumBytes = 256
+                Loop While NumBytes = 256 AndAlso LineSocket.Poll(TelnetWait * 1000, SelectMode.SelectRead)
             End If
         Catch ex As Exception
 
@@ -195,7 +196,7 @@ Public Class TZipLineGrandstreamHT503Telnet
                 Do
                     NumBytes = PhoneSocket.Receive(RecvBytes, RecvBytes.Length, SocketFlags.None)
                     RecvString += Encoding.ASCII.GetString(RecvBytes, 0, NumBytes)
-                Loop While NumBytes = 256
+                Loop While NumBytes = 256 AndAlso PhoneSocket.Poll(TelnetWait * 1000, SelectMode.SelectRead)
             End If
         Catch ex As Exception
 
@@ -343,7 +344,7 @@ Public Class TZipLineGrandstreamHT503Telnet
                     Do
                         NumBytes = tnSocket.Receive(RecvBytes, RecvBytes.Length, SocketFlags.None)
                         RecvString += Encoding.ASCII.GetString(RecvBytes, 0, NumBytes)
-                    Loop While NumBytes = 256
+                    Loop While NumBytes = 256 AndAlso tnSocket.Poll(TelnetWait * 1000, SelectMode.SelectRead)
                 End If
                 Return RecvString
             Catch ex As Exception
@@ -361,7 +362,7 @@ Public Class TZipLineGrandstreamHT503Telnet
                     Do
                         NumBytes = LineSocket.Receive(RecvBytes, RecvBytes.Length, SocketFlags.None)
                         RecvString += Encoding.ASCII.GetString(RecvBytes, 0, NumBytes)
-                    Loop While NumBytes = 256
+                    Loop While NumBytes = 256 AndAlso LineSocket.Poll(TelnetWait * 1000, SelectMode.SelectRead)
                 End If
                 Return RecvString
             Catch ex As Exception
@@ -379,7 +380,7 @@ Public Class TZipLineGrandstreamHT503Telnet
                     Do
                         NumBytes = PhoneSocket.Receive(RecvBytes, RecvBytes.Length, SocketFlags.None)
                         RecvString += Encoding.ASCII.GetString(RecvBytes, 0, NumBytes)
-                    Loop While NumBytes = 256
+                    Loop While NumBytes = 256 AndAlso PhoneSocket.Poll(TelnetWait * 1000, SelectMode.SelectRead)
                 End If
                 Return RecvString
             Catch ex As Exception

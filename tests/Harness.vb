@@ -31,6 +31,19 @@ Public Module Harness
         Threading.Thread.Sleep(1500)
     End Sub
 
+    ''' <summary>
+    ''' Runs Action while a ping to a unit's address fails at once (an unreachable route), so that
+    ''' it completes with an error and no reply.
+    ''' </summary>
+    Public Sub Unreachable(ByVal Action As Action)
+        Process.Start("ip", "route add unreachable 127.0.0.0/24").WaitForExit()
+        Try
+            Action()
+        Finally
+            Process.Start("ip", "route del unreachable 127.0.0.0/24").WaitForExit()
+        End Try
+    End Sub
+
     Public Function Unit(ByVal Name As String, ByVal ParamArray Lines() As String) As String
         Return "[" & Name & "]" & vbLf & String.Join(vbLf, Lines) & vbLf
     End Function

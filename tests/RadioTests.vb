@@ -20,6 +20,40 @@ Public Class RadioTests
         Assert.Equal({"Line", "Link01", "B"}, {Label(Network, "Phone"), Label(Network, "GroupID"), Label(Network, "Channel")})
         Click(Network, "TRG12_Click")
         Assert.Equal({"-", "Link02", "C"}, {Label(Network, "Phone"), Label(Network, "GroupID"), Label(Network, "Channel")})
+        ' Pings that complete with an error end the scan too, and the boxes come clear.
+        Devices()
+        Dim Rescued As Boolean
+        Using Watchdog As New Threading.Timer(Sub(State)
+                                                  Rescued = True
+                                                  Network.Ping.Done = True
+                                              End Sub, Nothing, 30000, Threading.Timeout.Infinite)
+            Unreachable(Sub() Answering(Sub() Click(Network, "ScanButton_Click")))
+        End Using
+        Assert.False(Rescued, "The scan waited on")
+        Assert.Equal({False, False, False, False}, {Part(Network, "T11").Checked, Part(Network, "R11").Checked, Part(Network, "T12").Checked, Part(Network, "R12").Checked})
+    End Sub
+
+    <Fact>
+    Public Sub SignalTablePingsEndWithThePhoneRadiosReplyFailedOrNot()
+        Devices(LineRadio, PhoneRadio)
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+        Dim Table As New ElleFen.TRadioSignalTable
+        Table.SignalTable_Load(Table, EventArgs.Empty)
+        Dim Rescued As Boolean
+        Dim Request As Action = Sub()
+                                    Using Watchdog As New Threading.Timer(Sub(State)
+                                                                              Rescued = True
+                                                                              Table.AllPingsDone = True
+                                                                          End Sub, Nothing, 20000, Threading.Timeout.Infinite)
+                                        Table.PingRequest()
+                                    End Using
+                                End Sub
+        Request()
+        Assert.True(ElleFen.TRadioSignalTable.Ping(12).Returned)
+        Devices()
+        Unreachable(Request)
+        Assert.False(Rescued, "PingRequest waited on")
+        Assert.False(ElleFen.TRadioSignalTable.Ping(12).Returned)
     End Sub
 
     <Fact>

@@ -94,16 +94,25 @@ Public Class StartTests
         End Using
         NetSet.PickAdapter()
         Assert.False(NetSet.NetCfg.DNSAuto)
+        ' No Ethernet LAN: the adapter at Index 0 keeps its configuration.
+        File.WriteAllText("wmi.txt", String.Join(vbLf, {
+            "[Win32_NetworkAdapter]", "Index=0", "NetConnectionID=Wireless Network Connection", "AdapterType=Ethernet 802.3", "NetConnectionStatus=2",
+            "[Win32_NetworkAdapterConfiguration]", "Index=0", "SettingID={D0}", "DHCPEnabled=True", "IPAddress=10.0.0.5"}))
+        Assert.Contains("No Ethernet Adapter Found!", Answering(Sub() NetSet.SetStaticIP({"127.0.0.250"}, {"255.255.255.0"}, "127.0.0.250", {""})))
+        Assert.Contains("IPAddress=10.0.0.5", WmiText())
     End Sub
 
     <Fact>
     Public Sub RestoreAdapterTakesDhcpForAnEmptyAddress()
-        Adapter(2, "DefaultIPGateway=", "DHCPEnabled=False", "DNSServerSearchOrder=10.0.0.2", "IPAddress=0.0.0.0", "IPSubnet=")
-        Dim NetSet As New ElleFen.TNetSet
-        NetSet.SetStaticIP({"127.0.0.250"}, {"255.255.255.0"}, "127.0.0.250", {""})
-        NetSet.RestoreAdapter()
-        Assert.Contains("DHCPEnabled=True", WmiText())
-        Assert.Contains("DNSServerSearchOrder=" & vbLf, WmiText())
+        ' An address of 0.0.0.0, and DHCP with no address stored at all
+        For Each Configuration As String() In {New String() {"DHCPEnabled=False", "IPAddress=0.0.0.0"}, New String() {"DHCPEnabled=True", "IPAddress="}}
+            Adapter(2, "DefaultIPGateway=", Configuration(0), "DNSServerSearchOrder=10.0.0.2", Configuration(1), "IPSubnet=")
+            Dim NetSet As New ElleFen.TNetSet
+            NetSet.SetStaticIP({"127.0.0.250"}, {"255.255.255.0"}, "127.0.0.250", {""})
+            NetSet.RestoreAdapter()
+            Assert.Contains("DHCPEnabled=True", WmiText())
+            Assert.Contains("DNSServerSearchOrder=" & vbLf, WmiText())
+        Next
     End Sub
 
     <Fact>

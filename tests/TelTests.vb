@@ -119,6 +119,52 @@ Public Class TelTests
         Telnet.Connect("127.0.0.12")
         Assert.Equal({"12", "1", "1", "(not set)"}, {Key("12"), Key("824"), Key("228"), Key("249")})
         Telnet.Disconnect()
+        ' The unit restarts while logging in, which drops the connection, and a new unit is up:
+        ' the failure is shown.
+        Dim Before As Integer = LogText().Length
+        Dim Dropper As New Timer With {.Interval = 100}
+        AddHandler Dropper.Tick, Sub()
+                                     If LogText().IndexOf(">Connect", Before) >= 0 Then
+                                         Dropper.Stop()
+                                         Devices(PhoneTel, Unit("Tel New", "Version=1.0.1.41"))
+                                     End If
+                                 End Sub
+        Dropper.Start()
+        Assert.Contains("Tel Config failed", Answering(Sub() Click(Program, "Configure")))
+    End Sub
+
+    <Fact>
+    Public Sub LoaderButtonsComeBackWhenAWriteFails()
+        For Each Handler As String In {"B501Get_Click", "B501LoadAll_Click"}
+            Devices(LineTel)
+            Dim Loader As New ElleFen.T503Telnet
+            Loader.Show()
+            Loader.Connect("127.0.0.11")
+            ' The unit restarts, which drops the connection.
+            Devices(LineTel)
+            Assert.Contains(Handler.Replace("_Click", ""), Answering(Sub() Click(Loader, Handler)))
+            Assert.True(CBool(Part(Loader, "B501Get").Enabled And Part(Loader, "B501Up").Visible), Handler)
+            Loader.Close()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub RepliesOfWholeBuffersAreReadWithoutWaitingForMore()
+        ' "get 99" is answered "99 = ", the value, vbCrLf and "HT503> ": 256 and 512 bytes here.
+        Devices(LineTel & "99=" & New String("x"c, 242), PhoneTel & "99=" & New String("x"c, 498))
+        Dim Telnet As New ElleFen.T503Telnet
+        Telnet.Connect("127.0.0.11")
+        ' A read that waits for more is ended by closing the connection.
+        Using Watchdog As New Threading.Timer(Sub(State) Telnet.Disconnect(), Nothing, 15000, Threading.Timeout.Infinite)
+            Assert.Equal(256, ElleFen.T503Telnet.SendCommand("get 99" & vbCrLf).Length)
+        End Using
+        Telnet.Disconnect()
+        Dim Tel As New ElleFen.TZipLineGrandstreamHT503Telnet
+        Tel.ConnectPhone()
+        Using Watchdog As New Threading.Timer(Sub(State) Part(Tel, "PhoneSocket").Close(), Nothing, 15000, Threading.Timeout.Infinite)
+            Assert.Equal(512, ElleFen.TZipLineGrandstreamHT503Telnet.SendCommand("Phone", "get 99").Length)
+        End Using
+        Part(Tel, "PhoneSocket").Close()
     End Sub
 
     <Fact>
@@ -149,5 +195,9 @@ Public Class TelTests
         Devices(LineTel)
         Assert.Contains("No Tel Found!", Answering(Sub() Click(Upgrade, "Scan_Click")))
         Assert.Equal({"", "1.0.1.41"}, {Label(Upgrade, "PhoneVersion"), Label(Upgrade, "LineVersion")})
+        ' No telnet connection: an empty reply, and no version in it.
+        Dim Telnet As New ElleFen.T503Telnet
+        Telnet.Connect("127.0.0.1")
+        Assert.Equal("", CStr(Telnet.Status.Version))
     End Sub
 End Class

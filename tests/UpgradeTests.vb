@@ -16,13 +16,13 @@ Public Class UpgradeTests
     End Sub
 
     ''' <summary>
-    ''' Sends Request to this PC's web server and returns what comes back before it closes, or
-    ''' Nothing when it keeps silent. The session logs through the main window's log, so this thread
-    ''' keeps pumping messages meanwhile, as the program's waits do.
+    ''' Sends Request to this PC's web server, on a new connection or on Connected, and returns what
+    ''' comes back before it closes, or Nothing when it keeps silent. The session logs through the
+    ''' main window's log, so this thread keeps pumping messages meanwhile, as the program's waits do.
     ''' </summary>
-    Private Function Serve(ByVal Request As String) As String
+    Private Function Serve(ByVal Request As String, Optional ByVal Connected As TcpClient = Nothing) As String
         Dim Reply = Threading.Tasks.Task.Run(Function()
-                                                 Using Client As New TcpClient("127.0.0.250", 80)
+                                                 Using Client As TcpClient = If(Connected, New TcpClient("127.0.0.250", 80))
                                                      Client.ReceiveTimeout = 3000
                                                      Dim Bytes As Byte() = Text.Encoding.ASCII.GetBytes(Request)
                                                      Client.GetStream().Write(Bytes, 0, Bytes.Length)
@@ -74,7 +74,18 @@ Public Class UpgradeTests
         ' Outside the data folder: closed without an answer.
         File.WriteAllText("secret.txt", "secret")
         Assert.Equal("", Serve("GET /../../secret.txt HTTP/1.0" & vbCrLf & vbCrLf))
-        ' Blank: no answer.
-        Assert.Null(Serve(""))
+        ' Blank: closed without an answer.
+        Assert.Equal("", Serve(""))
+        ' Binary files go out byte for byte.
+        File.WriteAllBytes("Data\fw.bin", {&H31, &H80, &HFF, &HA})
+        Assert.Contains("Content-Length: 4" & vbCrLf, Serve("GET /fw.bin HTTP/1.0" & vbCrLf & vbCrLf))
+        ' A client that connected first and asks after another one is answered on its own connection.
+        Dim Early As New TcpClient("127.0.0.250", 80)
+        Dim Accepted As DateTime = Now.AddSeconds(1)
+        While Now < Accepted
+            Application.DoEvents()
+        End While
+        Assert.EndsWith("index page", Serve("GET / HTTP/1.0" & vbCrLf & vbCrLf))
+        Assert.EndsWith("firmware", Serve("GET /ht503base.bin HTTP/1.0" & vbCrLf & vbCrLf, Early))
     End Sub
 End Class

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' A telephone adapter's telnet session as T503Telnet and TZipLineGrandstreamHT503Telnet read it:
 ''' a banner asking the password, then one reply a line, each ending in a prompt. The lines that
-''' arrive together are answered in one write, never a multiple of 256 bytes long.
+''' arrive together are answered in one write.
 ''' </summary>
 Public Class TelUnit
     Inherits Unit
@@ -89,7 +89,6 @@ Public Class TelUnit
                 Reply &= If(Answer = "", "", Answer & vbCrLf) & "HT503> "
             End While
             If Reply <> "" Then
-                If Reply.Length Mod 256 = 0 Then Reply &= " "
                 Send(Stream, Reply)
             End If
             If AfterReply IsNot Nothing Then
