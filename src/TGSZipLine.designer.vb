@@ -38,7 +38,7 @@ Partial Class TGSZipLine
         Me.Label11 = New System.Windows.Forms.Label
         Me.Label9 = New System.Windows.Forms.Label
         Me.ExitConfig = New System.Windows.Forms.Button
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.ButtonLog = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
         'GetIP
@@ -211,21 +211,21 @@ Partial Class TGSZipLine
         Me.ExitConfig.Text = "ExitConfig"
         Me.ExitConfig.UseVisualStyleBackColor = True
         '
-        'Button1
+        'ButtonLog
         '
-        Me.Button1.Location = New System.Drawing.Point(12, 7)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(94, 27)
-        Me.Button1.TabIndex = 25
-        Me.Button1.Text = "Log On"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.ButtonLog.Location = New System.Drawing.Point(12, 7)
+        Me.ButtonLog.Name = "ButtonLog"
+        Me.ButtonLog.Size = New System.Drawing.Size(94, 27)
+        Me.ButtonLog.TabIndex = 25
+        Me.ButtonLog.Text = "Log On"
+        Me.ButtonLog.UseVisualStyleBackColor = True
         '
         'TGSZipLine
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(747, 667)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.ButtonLog)
         Me.Controls.Add(Me.Label9)
         Me.Controls.Add(Me.ExitConfig)
         Me.Controls.Add(Me.Label11)
@@ -271,5 +271,5 @@ Partial Class TGSZipLine
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents ExitConfig As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents ButtonLog As System.Windows.Forms.Button
 End Class

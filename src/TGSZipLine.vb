@@ -43,7 +43,7 @@ Public Class TGSZipLine
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Log_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLog.Click
         My.Forms.TUtilZipLine24.Log.Show()
     End Sub
 End Class

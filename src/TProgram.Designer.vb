@@ -26,7 +26,7 @@ Partial Class TProgram
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(TProgram))
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.Button200 = New System.Windows.Forms.Button()
+        Me.ButtonConfigure = New System.Windows.Forms.Button()
         Me.LabelGroupID = New System.Windows.Forms.Label()
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.ToolStripLabelMode = New System.Windows.Forms.ToolStripLabel()
@@ -74,7 +74,7 @@ Partial Class TProgram
         '
         Me.GroupBox1.BackColor = System.Drawing.Color.White
         Me.GroupBox1.Controls.Add(Me.ToolStrip2)
-        Me.GroupBox1.Controls.Add(Me.Button200)
+        Me.GroupBox1.Controls.Add(Me.ButtonConfigure)
         Me.GroupBox1.Controls.Add(Me.LabelGroupID)
         Me.GroupBox1.Controls.Add(Me.ToolStrip1)
         Me.GroupBox1.Controls.Add(Me.TextBoxGroupID)
@@ -87,18 +87,18 @@ Partial Class TProgram
         Me.GroupBox1.TabStop = False
         Me.GroupBox1.Text = "Device"
         '
-        'Button200
+        'ButtonConfigure
         '
-        Me.Button200.BackColor = System.Drawing.Color.LightSteelBlue
-        Me.Button200.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button200.ForeColor = System.Drawing.Color.Black
-        Me.Button200.Location = New System.Drawing.Point(39, 115)
-        Me.Button200.Name = "Button200"
-        Me.Button200.Size = New System.Drawing.Size(110, 30)
-        Me.Button200.TabIndex = 34
-        Me.Button200.Text = "Configure"
-        Me.ToolTip1.SetToolTip(Me.Button200, "Configure" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Phone")
-        Me.Button200.UseVisualStyleBackColor = False
+        Me.ButtonConfigure.BackColor = System.Drawing.Color.LightSteelBlue
+        Me.ButtonConfigure.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ButtonConfigure.ForeColor = System.Drawing.Color.Black
+        Me.ButtonConfigure.Location = New System.Drawing.Point(39, 115)
+        Me.ButtonConfigure.Name = "ButtonConfigure"
+        Me.ButtonConfigure.Size = New System.Drawing.Size(110, 30)
+        Me.ButtonConfigure.TabIndex = 34
+        Me.ButtonConfigure.Text = "Configure"
+        Me.ToolTip1.SetToolTip(Me.ButtonConfigure, "Configure" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Phone")
+        Me.ButtonConfigure.UseVisualStyleBackColor = False
         '
         'LabelGroupID
         '
@@ -290,7 +290,7 @@ Partial Class TProgram
     Friend WithEvents BackgroundWorker10 As System.ComponentModel.BackgroundWorker
     Friend WithEvents BackgroundWorker6 As System.ComponentModel.BackgroundWorker
     Friend WithEvents BackgroundWorker0 As System.ComponentModel.BackgroundWorker
-    Friend WithEvents Button200 As System.Windows.Forms.Button
+    Friend WithEvents ButtonConfigure As System.Windows.Forms.Button
     Friend WithEvents BackgroundWorkerT100 As System.ComponentModel.BackgroundWorker
     Friend WithEvents BackgroundWorkerR100 As System.ComponentModel.BackgroundWorker
     Friend WithEvents Timer2 As System.Windows.Forms.Timer

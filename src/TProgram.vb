@@ -44,7 +44,7 @@ Public Class TProgram
         Dim RadioVersion As String
     End Structure
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub TProgram_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         TUtilZipLine24.Log.Add(">Program Load" & vbCrLf)
         Visible = True
@@ -65,7 +65,7 @@ Public Class TProgram
 
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub TProgram_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         TUtilZipLine24.Log.Add(">Program Unload" & vbCrLf)
         Visible = True
@@ -313,7 +313,7 @@ Public Class TProgram
     ''' prompt exits without touching either device. After that, the telephone adapter is programmed
     ''' before the radio.
     ''' </summary>
-    Private Sub Configure(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button200.Click
+    Private Sub Configure(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonConfigure.Click
 
         TUtilZipLine24.Log.Add(">Configure" & Now() & vbCrLf)
 

@@ -38,11 +38,11 @@ Partial Class TTGSZipline
         Me.Label11 = New System.Windows.Forms.Label
         Me.Label9 = New System.Windows.Forms.Label
         Me.ExitConfig = New System.Windows.Forms.Button
-        Me.Button1 = New System.Windows.Forms.Button
-        Me.Button2 = New System.Windows.Forms.Button
-        Me.Button3 = New System.Windows.Forms.Button
-        Me.Button4 = New System.Windows.Forms.Button
-        Me.Button5 = New System.Windows.Forms.Button
+        Me.ButtonLog = New System.Windows.Forms.Button
+        Me.ButtonConnectLine = New System.Windows.Forms.Button
+        Me.ButtonStatusLine = New System.Windows.Forms.Button
+        Me.ButtonStatusPhone = New System.Windows.Forms.Button
+        Me.ButtonConnectPhone = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
         'GetIP
@@ -215,61 +215,61 @@ Partial Class TTGSZipline
         Me.ExitConfig.Text = "ExitConfig"
         Me.ExitConfig.UseVisualStyleBackColor = True
         '
-        'Button1
+        'ButtonLog
         '
-        Me.Button1.Location = New System.Drawing.Point(12, 7)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(94, 27)
-        Me.Button1.TabIndex = 25
-        Me.Button1.Text = "Log On"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.ButtonLog.Location = New System.Drawing.Point(12, 7)
+        Me.ButtonLog.Name = "ButtonLog"
+        Me.ButtonLog.Size = New System.Drawing.Size(94, 27)
+        Me.ButtonLog.TabIndex = 25
+        Me.ButtonLog.Text = "Log On"
+        Me.ButtonLog.UseVisualStyleBackColor = True
         '
-        'Button2
+        'ButtonConnectLine
         '
-        Me.Button2.Location = New System.Drawing.Point(354, 73)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(94, 27)
-        Me.Button2.TabIndex = 26
-        Me.Button2.Text = "ConnectLine"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.ButtonConnectLine.Location = New System.Drawing.Point(354, 73)
+        Me.ButtonConnectLine.Name = "ButtonConnectLine"
+        Me.ButtonConnectLine.Size = New System.Drawing.Size(94, 27)
+        Me.ButtonConnectLine.TabIndex = 26
+        Me.ButtonConnectLine.Text = "ConnectLine"
+        Me.ButtonConnectLine.UseVisualStyleBackColor = True
         '
-        'Button3
+        'ButtonStatusLine
         '
-        Me.Button3.Location = New System.Drawing.Point(354, 106)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(94, 27)
-        Me.Button3.TabIndex = 27
-        Me.Button3.Text = "StatusLine"
-        Me.Button3.UseVisualStyleBackColor = True
+        Me.ButtonStatusLine.Location = New System.Drawing.Point(354, 106)
+        Me.ButtonStatusLine.Name = "ButtonStatusLine"
+        Me.ButtonStatusLine.Size = New System.Drawing.Size(94, 27)
+        Me.ButtonStatusLine.TabIndex = 27
+        Me.ButtonStatusLine.Text = "StatusLine"
+        Me.ButtonStatusLine.UseVisualStyleBackColor = True
         '
-        'Button4
+        'ButtonStatusPhone
         '
-        Me.Button4.Location = New System.Drawing.Point(491, 106)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(94, 27)
-        Me.Button4.TabIndex = 29
-        Me.Button4.Text = "StatusPhone"
-        Me.Button4.UseVisualStyleBackColor = True
+        Me.ButtonStatusPhone.Location = New System.Drawing.Point(491, 106)
+        Me.ButtonStatusPhone.Name = "ButtonStatusPhone"
+        Me.ButtonStatusPhone.Size = New System.Drawing.Size(94, 27)
+        Me.ButtonStatusPhone.TabIndex = 29
+        Me.ButtonStatusPhone.Text = "StatusPhone"
+        Me.ButtonStatusPhone.UseVisualStyleBackColor = True
         '
-        'Button5
+        'ButtonConnectPhone
         '
-        Me.Button5.Location = New System.Drawing.Point(491, 73)
-        Me.Button5.Name = "Button5"
-        Me.Button5.Size = New System.Drawing.Size(94, 27)
-        Me.Button5.TabIndex = 28
-        Me.Button5.Text = "ConnectPhone"
-        Me.Button5.UseVisualStyleBackColor = True
+        Me.ButtonConnectPhone.Location = New System.Drawing.Point(491, 73)
+        Me.ButtonConnectPhone.Name = "ButtonConnectPhone"
+        Me.ButtonConnectPhone.Size = New System.Drawing.Size(94, 27)
+        Me.ButtonConnectPhone.TabIndex = 28
+        Me.ButtonConnectPhone.Text = "ConnectPhone"
+        Me.ButtonConnectPhone.UseVisualStyleBackColor = True
         '
         'TGSZipLine
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(747, 667)
-        Me.Controls.Add(Me.Button4)
-        Me.Controls.Add(Me.Button5)
-        Me.Controls.Add(Me.Button3)
-        Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.ButtonStatusPhone)
+        Me.Controls.Add(Me.ButtonConnectPhone)
+        Me.Controls.Add(Me.ButtonStatusLine)
+        Me.Controls.Add(Me.ButtonConnectLine)
+        Me.Controls.Add(Me.ButtonLog)
         Me.Controls.Add(Me.Label9)
         Me.Controls.Add(Me.ExitConfig)
         Me.Controls.Add(Me.Label11)
@@ -314,9 +314,9 @@ Partial Class TTGSZipline
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents ExitConfig As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
-    Friend WithEvents Button4 As System.Windows.Forms.Button
-    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents ButtonLog As System.Windows.Forms.Button
+    Friend WithEvents ButtonConnectLine As System.Windows.Forms.Button
+    Friend WithEvents ButtonStatusLine As System.Windows.Forms.Button
+    Friend WithEvents ButtonStatusPhone As System.Windows.Forms.Button
+    Friend WithEvents ButtonConnectPhone As System.Windows.Forms.Button
 End Class

@@ -49,26 +49,26 @@ Public Class TTGSZipline
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Log_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLog.Click
         TLog.Show()
     End Sub
 
-    Private Sub ConnectLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub ConnectLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonConnectLine.Click
         GS.ConnectLine()
     End Sub
 
-    Private Sub StatusLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub StatusLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStatusLine.Click
         Dim tmp_str As String
         tmp_str = GS.StatusLine
         ' Each status reading becomes one log entry ending in vbCrLf.
         TUtilZipLine24.Log.Add(tmp_str + vbCrLf)
     End Sub
 
-    Private Sub ConnectPhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+    Private Sub ConnectPhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonConnectPhone.Click
         GS.ConnectPhone()
     End Sub
 
-    Private Sub StatusPhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub StatusPhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStatusPhone.Click
         Dim tmp_str As String
         tmp_str = GS.StatusPhone
         TUtilZipLine24.Log.Add(tmp_str + vbCrLf)

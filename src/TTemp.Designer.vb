@@ -36,15 +36,15 @@
         Me.LineBar = New TBar
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
-        Me.Button4 = New System.Windows.Forms.Button
-        Me.Button3 = New System.Windows.Forms.Button
-        Me.Button5 = New System.Windows.Forms.Button
+        Me.ButtonStop = New System.Windows.Forms.Button
+        Me.ButtonStart = New System.Windows.Forms.Button
+        Me.ButtonLog = New System.Windows.Forms.Button
         Me.GroupBox3 = New System.Windows.Forms.GroupBox
         Me.Label4 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
         Me.PhoneRadio = New System.Windows.Forms.CheckBox
         Me.LineRadio = New System.Windows.Forms.CheckBox
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.ButtonPing = New System.Windows.Forms.Button
         Me.PhoneTel = New System.Windows.Forms.CheckBox
         Me.LineTel = New System.Windows.Forms.CheckBox
         Me.Label8 = New System.Windows.Forms.Label
@@ -197,35 +197,35 @@
         Me.Label1.TabIndex = 2
         Me.Label1.Text = "Phone"
         '
-        'Button4
+        'ButtonStop
         '
-        Me.Button4.BackColor = System.Drawing.Color.LightSteelBlue
-        Me.Button4.Location = New System.Drawing.Point(93, 258)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(75, 23)
-        Me.Button4.TabIndex = 11
-        Me.Button4.Text = "Stop"
-        Me.Button4.UseVisualStyleBackColor = False
+        Me.ButtonStop.BackColor = System.Drawing.Color.LightSteelBlue
+        Me.ButtonStop.Location = New System.Drawing.Point(93, 258)
+        Me.ButtonStop.Name = "ButtonStop"
+        Me.ButtonStop.Size = New System.Drawing.Size(75, 23)
+        Me.ButtonStop.TabIndex = 11
+        Me.ButtonStop.Text = "Stop"
+        Me.ButtonStop.UseVisualStyleBackColor = False
         '
-        'Button3
+        'ButtonStart
         '
-        Me.Button3.BackColor = System.Drawing.Color.LightSteelBlue
-        Me.Button3.Location = New System.Drawing.Point(12, 258)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(75, 23)
-        Me.Button3.TabIndex = 10
-        Me.Button3.Text = "Start"
-        Me.Button3.UseVisualStyleBackColor = False
+        Me.ButtonStart.BackColor = System.Drawing.Color.LightSteelBlue
+        Me.ButtonStart.Location = New System.Drawing.Point(12, 258)
+        Me.ButtonStart.Name = "ButtonStart"
+        Me.ButtonStart.Size = New System.Drawing.Size(75, 23)
+        Me.ButtonStart.TabIndex = 10
+        Me.ButtonStart.Text = "Start"
+        Me.ButtonStart.UseVisualStyleBackColor = False
         '
-        'Button5
+        'ButtonLog
         '
-        Me.Button5.BackColor = System.Drawing.Color.LightSteelBlue
-        Me.Button5.Location = New System.Drawing.Point(174, 258)
-        Me.Button5.Name = "Button5"
-        Me.Button5.Size = New System.Drawing.Size(75, 23)
-        Me.Button5.TabIndex = 12
-        Me.Button5.Text = "Log"
-        Me.Button5.UseVisualStyleBackColor = False
+        Me.ButtonLog.BackColor = System.Drawing.Color.LightSteelBlue
+        Me.ButtonLog.Location = New System.Drawing.Point(174, 258)
+        Me.ButtonLog.Name = "ButtonLog"
+        Me.ButtonLog.Size = New System.Drawing.Size(75, 23)
+        Me.ButtonLog.TabIndex = 12
+        Me.ButtonLog.Text = "Log"
+        Me.ButtonLog.UseVisualStyleBackColor = False
         '
         'GroupBox3
         '
@@ -234,7 +234,7 @@
         Me.GroupBox3.Controls.Add(Me.Label3)
         Me.GroupBox3.Controls.Add(Me.PhoneRadio)
         Me.GroupBox3.Controls.Add(Me.LineRadio)
-        Me.GroupBox3.Controls.Add(Me.Button1)
+        Me.GroupBox3.Controls.Add(Me.ButtonPing)
         Me.GroupBox3.Controls.Add(Me.PhoneTel)
         Me.GroupBox3.Controls.Add(Me.LineTel)
         Me.GroupBox3.Location = New System.Drawing.Point(12, 12)
@@ -278,14 +278,14 @@
         Me.LineRadio.TabIndex = 9
         Me.LineRadio.UseVisualStyleBackColor = True
         '
-        'Button1
+        'ButtonPing
         '
-        Me.Button1.Location = New System.Drawing.Point(140, 39)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(75, 23)
-        Me.Button1.TabIndex = 8
-        Me.Button1.Text = "Ping"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.ButtonPing.Location = New System.Drawing.Point(140, 39)
+        Me.ButtonPing.Name = "ButtonPing"
+        Me.ButtonPing.Size = New System.Drawing.Size(75, 23)
+        Me.ButtonPing.TabIndex = 8
+        Me.ButtonPing.Text = "Ping"
+        Me.ButtonPing.UseVisualStyleBackColor = True
         '
         'PhoneTel
         '
@@ -324,11 +324,11 @@
         Me.BackgroundImage = CType(resources.GetObject("$this.BackgroundImage"), System.Drawing.Image)
         Me.ClientSize = New System.Drawing.Size(263, 310)
         Me.Controls.Add(Me.Label8)
-        Me.Controls.Add(Me.Button5)
+        Me.Controls.Add(Me.ButtonLog)
         Me.Controls.Add(Me.GroupBox3)
         Me.Controls.Add(Me.GroupBox2)
-        Me.Controls.Add(Me.Button4)
-        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.ButtonStop)
+        Me.Controls.Add(Me.ButtonStart)
         Me.Controls.Add(Me.GroupBox1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -353,10 +353,10 @@
     Friend WithEvents LineTel As System.Windows.Forms.CheckBox
     Friend WithEvents LineBar As ElleFen.TBar
     Friend WithEvents PhoneBar As ElleFen.TBar
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button5 As System.Windows.Forms.Button
-    Friend WithEvents Button4 As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents ButtonPing As System.Windows.Forms.Button
+    Friend WithEvents ButtonLog As System.Windows.Forms.Button
+    Friend WithEvents ButtonStop As System.Windows.Forms.Button
+    Friend WithEvents ButtonStart As System.Windows.Forms.Button
     Friend WithEvents PhoneRadio As System.Windows.Forms.CheckBox
     Friend WithEvents LineRadio As System.Windows.Forms.CheckBox
     Friend WithEvents Label4 As System.Windows.Forms.Label

@@ -37,7 +37,7 @@ Public Class TTemp
     End Sub
 
     ' Click
-    Private Sub Ping_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Ping_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPing.Click
 
         ' NetworkOK stays True when 1.1.1.x pings fail. Only a default-address reply clears it.
         NetworkOK = True
@@ -92,7 +92,7 @@ Public Class TTemp
         Me.Cursor = Cursors.Default
 
     End Sub
-    Private Sub Log_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+    Private Sub Log_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLog.Click
         TUtilZipLine24.Log.Show()
     End Sub
     Private Sub Once_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -133,7 +133,7 @@ Public Class TTemp
         LineBar.Level = 0
         PhoneBar.Level = 0
     End Sub
-    Private Sub Start_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub Start_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStart.Click
 
         Dim UpRange As Integer = 0
         Dim LowRange As Integer = 100
@@ -161,7 +161,7 @@ Public Class TTemp
 
         Me.Cursor = Cursors.AppStarting
         ' Moves focus to Stop, so a key press stops the loop rather than starting another run.
-        Button4.Focus()
+        ButtonStop.Focus()
 
         ' Each device is pinged once, with a 100 ms timeout. Only devices that answer here are
         ' polled in the loop, and they stay polled even if they stop answering later.
@@ -248,10 +248,10 @@ Public Class TTemp
         End While
 
         Me.Cursor = Cursors.Default
-        Button3.Focus()
+        ButtonStart.Focus()
 
     End Sub
-    Private Sub Stop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub Stop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStop.Click
         TStop = True
     End Sub
 

@@ -24,7 +24,7 @@ Public Class TUtilZipLine24
     Public Shared Program As New TProgram
 
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub TUtilZipLine24_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Log.Hide()
 
         Log.Add(">TUtilZipLine24 Load" & vbNewLine)
@@ -58,7 +58,7 @@ Public Class TUtilZipLine24
         End Try
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub TUtilZipLine24_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Log.Add(">TUtilZipLine24 Unload" & vbNewLine)
 
         ' This waits for a cable before the adapter is restored, so the restore is never skipped.
@@ -71,7 +71,7 @@ Public Class TUtilZipLine24
         Log.Save()
     End Sub
 
-    Public Sub Form1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Public Sub TUtilZipLine24_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' The form's KeyPreview setting lets these shortcuts fire while a child control has focus.
         If e.Shift And e.Alt And e.KeyCode = Keys.E Then
             If PasswordOK() Then

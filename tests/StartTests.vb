@@ -64,12 +64,12 @@ Public Class StartTests
         DhcpAdapter(2)
         Dim Main As ElleFen.TUtilZipLine24 = MainForm()
         Dim Expand As New KeyEventArgs(Keys.E Or Keys.Shift Or Keys.Alt)
-        Answering(Sub() Main.Form1_KeyDown(Main, Expand), "Valmezo Diagnostics", "wrong")
+        Answering(Sub() Main.TUtilZipLine24_KeyDown(Main, Expand), "Valmezo Diagnostics", "wrong")
         Assert.False(Main.Log.Visible)
         Assert.Contains("Expand Screen Password Bad", LogText())
-        Answering(Sub() Main.Form1_KeyDown(Main, Expand), "Valmezo Diagnostics", "CHANGE_ME")
+        Answering(Sub() Main.TUtilZipLine24_KeyDown(Main, Expand), "Valmezo Diagnostics", "CHANGE_ME")
         Assert.True(Main.Log.Visible)
-        Main.Form1_KeyDown(Main, New KeyEventArgs(Keys.C Or Keys.Shift Or Keys.Alt))
+        Main.TUtilZipLine24_KeyDown(Main, New KeyEventArgs(Keys.C Or Keys.Shift Or Keys.Alt))
         Assert.False(Main.Log.Visible)
     End Sub
 
