@@ -153,14 +153,13 @@ Public Class HTTPSession
     End Sub
 
     ''' <summary>
-    ''' The parameter is a file path, not the request text. This sends a 200 header, then the body,
-    ''' then closes the socket.
+    ''' Sends a 200 header, then the file's bytes as the body, then closes the socket.
     ''' </summary>
-    Private Sub sendHTMLResponse(ByVal httpRequest As String)
+    Private Sub sendHTMLResponse(ByVal filePath As String)
         Try
             ' The file's bytes as they are, firmware included. Content-Length is taken from this
             ' array, so the header matches the bytes actually sent.
-            Dim fileContentArray As Byte() = File.ReadAllBytes(httpRequest)
+            Dim fileContentArray As Byte() = File.ReadAllBytes(filePath)
 
             Dim htmlHeader As String = "HTTP/1.0 200 OK" & vbCrLf & _
                 "Server: WebServer 1.0" & vbCrLf & _

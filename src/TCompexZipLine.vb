@@ -284,10 +284,10 @@ Public Class TCompexZipLine
             Dim Keyword As String
             Dim IPStatisticsAnswer As String
             Dim ESSIDText As String = ""
-            Dim wClient2 As WebClient = New WebClient()
+            Dim wClient As WebClient = New WebClient()
 
             ' The getter has no Try, so download and search errors reach the caller.
-            IPStatisticsAnswer = wClient2.DownloadString("http://" + IPAddress + "/form/sysinfo")
+            IPStatisticsAnswer = wClient.DownloadString("http://" + IPAddress + "/form/sysinfo")
             Keyword = "ESSID"
             Finish = InStr(IPStatisticsAnswer, Keyword, CompareMethod.Text)
             Keyword = "E9E9FE"
@@ -305,7 +305,7 @@ Public Class TCompexZipLine
             ' Strips everything except word characters and "-". This removes the leading ">" and
             ' padding, and also removes any spaces or dots in the real name.
             ESSIDText = System.Text.RegularExpressions.Regex.Replace(ESSIDText, "([^\w\d-])+", "")
-            wClient2.Dispose()
+            wClient.Dispose()
             Return ESSIDText
         End Get
 
@@ -372,22 +372,22 @@ Public Class TCompexZipLine
 
     Public Property Channel24(ByVal device)
         Get
-            Dim wClient3 As WebClient = New WebClient()
-            Dim IPStatisicsAnswer As String = wClient3.DownloadString("http://" + device + "/form/sysinfo")
+            Dim wClient As WebClient = New WebClient()
+            Dim IPStatisticsAnswer As String = wClient.DownloadString("http://" + device + "/form/sysinfo")
             Dim Keyword As String
-            Dim InstanceOf As Integer
+            Dim Length As Integer
             Dim Range As Integer
             Dim Start As Integer
             Dim TempString As String
-            wClient3.Dispose()
+            wClient.Dispose()
             Keyword = "Channel"
             Range = 66
-            InstanceOf = 3
+            Length = 3
 
-            Start = InStr(IPStatisicsAnswer, Keyword, CompareMethod.Text)
+            Start = InStr(IPStatisticsAnswer, Keyword, CompareMethod.Text)
             ' Takes the 3 characters that sit 66 characters after the start of "Channel". If the
             ' label is absent, Start is 0 and the slice comes from near the top of the page.
-            TempString = Mid(IPStatisicsAnswer, Start + Range, InstanceOf)
+            TempString = Mid(IPStatisticsAnswer, Start + Range, Length)
 
             ' "11" must be tested before "1", because any window containing "11" also contains
             ' "1". For example " 11" gives C, " 6 " gives B, and " 1 " gives A.
@@ -410,20 +410,20 @@ Public Class TCompexZipLine
 
     Public Property Channel58(ByVal device)
         Get
-            Dim wClient3 As WebClient = New WebClient()
-            Dim IPStatisicsAnswer As String = wClient3.DownloadString("http://" + My.Settings.Default.BaseIP + "1" + device + "/form/sysinfo")
+            Dim wClient As WebClient = New WebClient()
+            Dim IPStatisticsAnswer As String = wClient.DownloadString("http://" + My.Settings.Default.BaseIP + "1" + device + "/form/sysinfo")
             Dim Keyword As String
-            Dim InstanceOf As Integer
+            Dim Length As Integer
             Dim Range As Integer
             Dim Start As Integer
             Dim TempString As String
-            wClient3.Dispose()
+            wClient.Dispose()
             Keyword = "Channel"
             Range = 66
-            InstanceOf = 3
+            Length = 3
 
-            Start = InStr(IPStatisicsAnswer, Keyword, CompareMethod.Text)
-            TempString = Mid(IPStatisicsAnswer, Start + Range, InstanceOf)
+            Start = InStr(IPStatisticsAnswer, Keyword, CompareMethod.Text)
+            TempString = Mid(IPStatisticsAnswer, Start + Range, Length)
 
             ' These are exact comparisons, so the 3 character window must hold the number with no
             ' padding. For example "149" gives A, but " 49" gives N/A.

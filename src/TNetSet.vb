@@ -98,11 +98,11 @@ Public Class TNetSet
     Public Sub PickAdapter()
 
 
-        Dim objWMISempahoreSearcher As System.Management.ManagementObjectSearcher
-        Dim objWMISempahore As System.Management.ManagementObject
-        Dim mycount As Integer = 0
-        Dim mycount2 As Integer = 0
-        Dim mycount3 As Integer = 0
+        Dim objWMIAdapterSearcher As System.Management.ManagementObjectSearcher
+        Dim objWMIAdapter As System.Management.ManagementObject
+        Dim AdapterCount As Integer = 0
+        Dim LANCount As Integer = 0
+        Dim EthernetCount As Integer = 0
         Dim Connection As String
 
         Dim objWMINASearcher As System.Management.ManagementObjectSearcher
@@ -117,29 +117,29 @@ Public Class TNetSet
 
         Try
             ' Pick Ethernet adapter on Local Area Connection
-            objWMISempahoreSearcher = New System.Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_NetworkAdapter")
+            objWMIAdapterSearcher = New System.Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_NetworkAdapter")
 
             TUtilZipLine24.Log.Add("-> Network Adapter" & vbCrLf)
 
-            For Each objWMISempahore In objWMISempahoreSearcher.Get()
+            For Each objWMIAdapter In objWMIAdapterSearcher.Get()
 
-                mycount = mycount + 1
+                AdapterCount = AdapterCount + 1
 
-                Connection = objWMISempahore.Item("NetConnectionID")
+                Connection = objWMIAdapter.Item("NetConnectionID")
                 ' In VB a string compared with Nothing is treated as "", so adapters with no
                 ' connection name and those with an empty one are both skipped.
                 If Connection <> Nothing Then
                     ' Contains also matches numbered names such as "Local Area Connection 2".
                     If Connection.Contains("Local Area Connection") Then
-                        mycount2 = mycount2 + 1
+                        LANCount = LANCount + 1
                         ' Pick Ethernet (vs Token Ring, Fiber, ATM, etc.)
-                        If objWMISempahore.Item("AdapterType") = "Ethernet 802.3" Then
-                            mycount3 = mycount3 + 1
+                        If objWMIAdapter.Item("AdapterType") = "Ethernet 802.3" Then
+                            EthernetCount = EthernetCount + 1
                             ' When several adapters match, the last one enumerated wins; "Ethernet
                             ' count" in the log shows how many matched.
-                            NetCfg.Index = objWMISempahore.Item("Index")
+                            NetCfg.Index = objWMIAdapter.Item("Index")
                             TUtilZipLine24.Log.Add("Index: " & NetCfg.Index & vbCrLf)
-                            NetCfg.NetConnectionStatus = objWMISempahore.Item("NetConnectionStatus")
+                            NetCfg.NetConnectionStatus = objWMIAdapter.Item("NetConnectionStatus")
                             TUtilZipLine24.Log.Add("NetConnectionStatus: " + NetCfg.NetConnectionStatus & vbCrLf)
                         End If
                     End If
@@ -150,9 +150,9 @@ Public Class TNetSet
             ' ********************** Get Network Adapter Configuration Settings for future use  
             ' Or at least initialize the structure
 
-            TUtilZipLine24.Log.Add("Adapter count: " + mycount.ToString() & vbCrLf)
-            TUtilZipLine24.Log.Add("LAN count: " + mycount2.ToString() & vbCrLf)
-            TUtilZipLine24.Log.Add("Ethernet count: " + mycount3.ToString() & vbCrLf)
+            TUtilZipLine24.Log.Add("Adapter count: " + AdapterCount.ToString() & vbCrLf)
+            TUtilZipLine24.Log.Add("LAN count: " + LANCount.ToString() & vbCrLf)
+            TUtilZipLine24.Log.Add("Ethernet count: " + EthernetCount.ToString() & vbCrLf)
 
             TUtilZipLine24.Log.Add("<- Network Adapter" & vbCrLf)
 
@@ -170,17 +170,17 @@ Public Class TNetSet
 
             TUtilZipLine24.Log.Add("SettingID: " + NetCfg.SettingID & vbCrLf)
 
-            Dim ComputerID, regError As String
+            Dim NameServer, regError As String
 
             ' RegValue only records "no value" when ErrInfo comes in empty, so it must start as
             ' "".
             regError = ""
 
-            ComputerID = RegValue(Microsoft.Win32.RegistryHive.LocalMachine, "SYSTEM\CurrentControlSet\Services\Tcpip\Parameters\Interfaces\" + NetCfg.SettingID + "\", "NameServer", regError)
+            NameServer = RegValue(Microsoft.Win32.RegistryHive.LocalMachine, "SYSTEM\CurrentControlSet\Services\Tcpip\Parameters\Interfaces\" + NetCfg.SettingID + "\", "NameServer", regError)
 
             ' An empty NameServer means the DNS servers are not fixed. A missing key or value also
             ' returns "" and so also sets DNSAuto.
-            If ComputerID = "" Then
+            If NameServer = "" Then
                 NetCfg.DNSAuto = True
                 TUtilZipLine24.Log.Add("DNS Auto - On" & vbCrLf)
             Else
@@ -188,9 +188,9 @@ Public Class TNetSet
                 TUtilZipLine24.Log.Add("DNS Auto - Off" & vbCrLf)
             End If
 
-            ' mycount3 is only counted inside the LAN test, so it never exceeds mycount2; the
+            ' EthernetCount is only counted inside the LAN test, so it never exceeds LANCount; the
             ' message warns but does not stop the caller.
-            If mycount2 < 1 Or mycount3 < 1 Then
+            If LANCount < 1 Or EthernetCount < 1 Then
                 MsgBox("No Ethernet Adapter Found!")
             End If
 

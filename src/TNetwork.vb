@@ -109,15 +109,15 @@ Public Class TNetwork
                 Dim words() As String = userToken.Split(CType(".", Char))
                 IPnum = Convert.ToInt16(words(3))
                 ResponseCount += 1
-                Dim TripThyme As String = e.Reply.RoundtripTime
+                Dim TripTime As String = e.Reply.RoundtripTime
                 If e.Reply.Status = Net.NetworkInformation.IPStatus.Success Then
-                    TNetwork.Add(ResponseCount.ToString & " " & e.UserState.ToString & " " & IPnum.ToString & " " & TripThyme & " " & "True" & Chr(13) + Chr(10))
+                    TNetwork.Add(ResponseCount.ToString & " " & e.UserState.ToString & " " & IPnum.ToString & " " & TripTime & " " & "True" & Chr(13) + Chr(10))
                     TNetwork.Device(IPnum).PingReply = True
-                    TNetwork.Device(IPnum).PingTime = TripThyme
+                    TNetwork.Device(IPnum).PingTime = TripTime
                 Else
-                    TNetwork.Add(ResponseCount.ToString & " " & e.UserState.ToString & " " & IPnum.ToString & " " & TripThyme & " " & "False" & Chr(13) + Chr(10))
+                    TNetwork.Add(ResponseCount.ToString & " " & e.UserState.ToString & " " & IPnum.ToString & " " & TripTime & " " & "False" & Chr(13) + Chr(10))
                     TNetwork.Device(IPnum).PingReply = False
-                    TNetwork.Device(IPnum).PingTime = TripThyme
+                    TNetwork.Device(IPnum).PingTime = TripTime
                 End If
             Catch ex As Exception
                 ' A ping that completes with an error has no Reply: the unit counts as not answering.
@@ -133,16 +133,16 @@ Public Class TNetwork
     End Class
     '########################################################################################################
     Private Sub NetworkPing()
-        Dim Listleft, Listright, IPnum1, IPnum2 As Object
+        Dim FirstRadio, LastRadio, FirstTel, LastTel As Object
 
         Dim IPList As Object = New List(Of String)
-        Dim LeftList As String
+        Dim BaseIP As String
 
-        IPnum1 = 11
-        IPnum2 = 12
-        Listleft = 111
-        Listright = 112
-        LeftList = My.Settings.Default.BaseIP
+        FirstTel = 11
+        LastTel = 12
+        FirstRadio = 111
+        LastRadio = 112
+        BaseIP = My.Settings.Default.BaseIP
         Dim i As Integer
 
         Try
@@ -150,11 +150,11 @@ Public Class TNetwork
             ' once.
             Ping.Done = False
             IPList.Clear()
-            For i = IPnum1 To IPnum2
-                IPList.Add(LeftList & i.ToString)
+            For i = FirstTel To LastTel
+                IPList.Add(BaseIP & i.ToString)
             Next i
-            For i = Listleft To Listright
-                IPList.Add(LeftList & i.ToString)
+            For i = FirstRadio To LastRadio
+                IPList.Add(BaseIP & i.ToString)
             Next i
 
             Ping.Request(IPList)

@@ -714,12 +714,12 @@ Public Class TRadioSignalTable
     ''' </summary>
     Private Function NoPacketErrors(ByVal IP) As Boolean
         Dim Reply As String = Radio.GetClientStatisticsReply(IP.ToString)
-        Dim TxErrorReply As String = ClientStats.RxError(Reply)
-        AddToLog(IP.ToString & " RX Error " & TxErrorReply & vbNewLine)
-        Dim RxErrorReply As String = ClientStats.TxError(Reply)
-        AddToLog(IP.ToString & " TX Error " & RxErrorReply & vbNewLine)
+        Dim RxErrorReply As String = ClientStats.RxError(Reply)
+        AddToLog(IP.ToString & " RX Error " & RxErrorReply & vbNewLine)
+        Dim TxErrorReply As String = ClientStats.TxError(Reply)
+        AddToLog(IP.ToString & " TX Error " & TxErrorReply & vbNewLine)
 
-        Dim total As String = (Integer.Parse(TxErrorReply) + Integer.Parse(RxErrorReply))
+        Dim total As String = (Integer.Parse(RxErrorReply) + Integer.Parse(TxErrorReply))
         ' total holds the sum as text, and this comparison converts it back to a number.
         If total > 0 Then
             Return False
@@ -736,32 +736,32 @@ Public Class TRadioSignalTable
             If Ping(i).Returned Then
                 Dim CliStatsReq As String
                 CliStatsReq = Radio.GetClientStatisticsReply(i.ToString)
-                Dim TxUnicastPacketsReply As String = ClientStats(CliStatsReq)
-                AddToLog(i.ToString & " RX MSDU " & TxUnicastPacketsReply & vbNewLine)
-                Dim TxUnicastPacketsReply2 As String = ClientStats.RxData(CliStatsReq)
-                AddToLog(i.ToString & " RX Data " & TxUnicastPacketsReply2 & vbNewLine)
-                Dim TxUnicastPacketsReply3 As String = ClientStats.RxMulti(CliStatsReq)
-                AddToLog(i.ToString & " RX Multi " & TxUnicastPacketsReply3 & vbNewLine)
-                Dim TxUnicastPacketsReply4 As String = ClientStats.RxMgt(CliStatsReq)
-                AddToLog(i.ToString & " RX Mgt " & TxUnicastPacketsReply4 & vbNewLine)
-                Dim TxUnicastPacketsReply5 As String = ClientStats.RxControl(CliStatsReq)
-                AddToLog(i.ToString & " RX Control " & TxUnicastPacketsReply5 & vbNewLine)
+                Dim RxMSDUReply As String = ClientStats(CliStatsReq)
+                AddToLog(i.ToString & " RX MSDU " & RxMSDUReply & vbNewLine)
+                Dim RxDataReply As String = ClientStats.RxData(CliStatsReq)
+                AddToLog(i.ToString & " RX Data " & RxDataReply & vbNewLine)
+                Dim RxMultiReply As String = ClientStats.RxMulti(CliStatsReq)
+                AddToLog(i.ToString & " RX Multi " & RxMultiReply & vbNewLine)
+                Dim RxMgtReply As String = ClientStats.RxMgt(CliStatsReq)
+                AddToLog(i.ToString & " RX Mgt " & RxMgtReply & vbNewLine)
+                Dim RxControlReply As String = ClientStats.RxControl(CliStatsReq)
+                AddToLog(i.ToString & " RX Control " & RxControlReply & vbNewLine)
 
-                Dim TxUnicastPacketsReply6 As String = ClientStats.RxError(CliStatsReq)
-                AddToLog(i.ToString & " RX Error " & TxUnicastPacketsReply6 & vbNewLine)
-                Dim RxUnicastPacketsReply As String = ClientStats.TxMSDU(CliStatsReq)
-                AddToLog(i.ToString & " Tx MSDU " & RxUnicastPacketsReply & vbNewLine)
-                Dim RxUnicastPacketsReply2 As String = ClientStats.TxData(CliStatsReq)
-                AddToLog(i.ToString & " Tx Data " & RxUnicastPacketsReply2 & vbNewLine)
-                Dim RxUnicastPacketsReply3 As String = ClientStats.TxMulti(CliStatsReq)
-                AddToLog(i.ToString & " Tx Multi " & RxUnicastPacketsReply3 & vbNewLine)
-                Dim RxUnicastPacketsReply4 As String = ClientStats.TxMgt(CliStatsReq)
-                AddToLog(i.ToString & " Tx Mgt " & RxUnicastPacketsReply4 & vbNewLine)
-                Dim RxUnicastPacketsReply5 As String = ClientStats.TxControl(CliStatsReq)
-                AddToLog(i.ToString & " Tx Control " & RxUnicastPacketsReply5 & vbNewLine)
+                Dim RxErrorReply As String = ClientStats.RxError(CliStatsReq)
+                AddToLog(i.ToString & " RX Error " & RxErrorReply & vbNewLine)
+                Dim TxMSDUReply As String = ClientStats.TxMSDU(CliStatsReq)
+                AddToLog(i.ToString & " Tx MSDU " & TxMSDUReply & vbNewLine)
+                Dim TxDataReply As String = ClientStats.TxData(CliStatsReq)
+                AddToLog(i.ToString & " Tx Data " & TxDataReply & vbNewLine)
+                Dim TxMultiReply As String = ClientStats.TxMulti(CliStatsReq)
+                AddToLog(i.ToString & " Tx Multi " & TxMultiReply & vbNewLine)
+                Dim TxMgtReply As String = ClientStats.TxMgt(CliStatsReq)
+                AddToLog(i.ToString & " Tx Mgt " & TxMgtReply & vbNewLine)
+                Dim TxControlReply As String = ClientStats.TxControl(CliStatsReq)
+                AddToLog(i.ToString & " Tx Control " & TxControlReply & vbNewLine)
 
-                Dim RxUnicastPacketsReply6 As String = ClientStats.TxError(CliStatsReq)
-                AddToLog(i.ToString & " Tx Error " & RxUnicastPacketsReply6 & vbNewLine)
+                Dim TxErrorReply As String = ClientStats.TxError(CliStatsReq)
+                AddToLog(i.ToString & " Tx Error " & TxErrorReply & vbNewLine)
 
             End If
         Next i
