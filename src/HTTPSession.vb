@@ -41,7 +41,7 @@ Public Class HTTPSession
                 pThread.Start()
             Catch err As Exception
 
-                TUtilZipLine24.Log.Add(err.StackTrace.ToString)
+                TUtilZipLine24.Log.Add(err.StackTrace)
 
                 If clientSocket.Connected Then
                     clientSocket.Close()
@@ -142,7 +142,7 @@ Public Class HTTPSession
 
         Catch err As Exception
 
-            TUtilZipLine24.Log.Add(err.StackTrace.ToString)
+            TUtilZipLine24.Log.Add(err.StackTrace)
 
             If clientSocket.Connected Then
                 clientSocket.Close()
@@ -166,7 +166,7 @@ Public Class HTTPSession
                 "Content-Length: " & fileContentArray.Length & vbCrLf & _
                 "Content-Type: " & _
                 "application/octet-stream" & vbCrLf & vbCrLf
-            Dim headerArray As Byte() = System.Text.Encoding.ASCII.GetBytes((htmlHeader))
+            Dim headerArray As Byte() = System.Text.Encoding.ASCII.GetBytes(htmlHeader)
 
             TUtilZipLine24.Log.Add("HTML Header: " & vbCrLf & htmlHeader)
 
@@ -181,7 +181,7 @@ Public Class HTTPSession
 
         Catch err As Exception
 
-            TUtilZipLine24.Log.Add(err.StackTrace.ToString)
+            TUtilZipLine24.Log.Add(err.StackTrace)
 
             If clientSocket.Connected Then
                 clientSocket.Close()

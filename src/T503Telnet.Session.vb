@@ -101,13 +101,11 @@ Partial Public Class T503Telnet
   Public Sub Connect(ByVal PIPAddress)
     TUtilZipLine24.Log.Add(">Connect" & vbCrLf)
 
-    Dim TN As TNetSet
     Dim SendString As String
     Dim TelnetPort As String = "23"
 
     remoteIPAddress = IPAddress.Parse(PIPAddress.Trim)
     ep = New IPEndPoint(remoteIPAddress, TelnetPort.Trim)
-    TN = New TNetSet
     'Clear out the strings...
     Command = ""
     RecvString = String.Empty
@@ -170,7 +168,6 @@ Partial Public Class T503Telnet
   ''' Completion is judged by DefaultIP answering a ping, not by the address passed in.
   ''' </summary>
   Public Sub Reset(ByVal IPAddress)
-    Dim TN As New TNetSet
     TUtilZipLine24.Log.Add(">Tel Reset" & vbCrLf)
     'Send Reset
     Command = "reset"

@@ -245,7 +245,7 @@ Public Class TGSUpgrade
     End Sub
 
     ''' <summary>
-    ''' Busy-waits on the wall clock while pumping messages. sec must convert with CDbl, or this
+    ''' Busy-waits on the wall clock while pumping messages. sec must convert to a number, or this
     ''' throws.
     ''' </summary>
     Private Sub Wait(ByVal sec As Object)
@@ -253,7 +253,7 @@ Public Class TGSUpgrade
         TimeA = Now
         Dim TimeB As Date
 
-        TimeB = TimeA.AddSeconds(CDbl(sec))
+        TimeB = TimeA.AddSeconds(sec)
         Do Until Now >= TimeB
             Application.DoEvents()
         Loop
@@ -275,7 +275,7 @@ Public Class TGSUpgrade
 
             ' Telnet to Phone
             GS.Connect(PhoneIP)
-            PhoneVersion.Text = CStr(GS.Status.Version)
+            PhoneVersion.Text = GS.Status.Version
             GS.Config.ExitConfig()
             GS.Disconnect()
         Else
@@ -288,7 +288,7 @@ Public Class TGSUpgrade
 
             ' Telnet to Line
             GS.Connect(LineIP)
-            LineVersion.Text = CStr(GS.Status.Version)
+            LineVersion.Text = GS.Status.Version
             GS.Config.ExitConfig()
             GS.Disconnect()
         Else

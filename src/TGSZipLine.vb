@@ -8,7 +8,7 @@ Public Class TGSZipLine
     Public Sub GetIP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetIP.Click
         ' The address is read only here, then passed by Connect, Reset and Reboot, which get
         ' Nothing if GetIP was never clicked.
-        PingedIP = CStr(GS.IP)
+        PingedIP = GS.IP
     End Sub
 
     Public Sub Connect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Connect.Click

@@ -11,7 +11,7 @@ Public Class TLog
         ' Each UTF-8 byte is shifted left one bit and its top bit is dropped, so 0x41 becomes 0x82
         ' and 0xC3 becomes 0x86.
         For i As Integer = 0 To bytes.Length - 1
-            bytes(i) = CByte(bytes(i) << 1)
+            bytes(i) = bytes(i) << 1
         Next
 
         Return bytes
@@ -45,8 +45,6 @@ Public Class TLog
     End Sub
 
     Public Sub Save()
-
-        Dim I As Integer = 0
 
         If System.IO.Directory.Exists("c:\valmezo\log") = False Then
 

@@ -42,13 +42,11 @@ Public Class TNetSet
 
         Dim objWMIMC As System.Management.ManagementClass, objWMI, outParams As System.Management.ManagementBaseObject, colNAC As System.Management.ManagementObjectCollection
         Dim objWMINAC As System.Management.ManagementObject
-        Dim MyGateway As System.Net.IPAddress
 
         objWMIMC = New System.Management.ManagementClass("Win32_NetworkAdapterConfiguration")
 
         objWMI = Nothing
         outParams = Nothing
-        MyGateway = Nothing
 
         ' Picking and storing must come before any change, since RestoreAdapter rebuilds the old
         ' settings from NetCfg. A second call before RestoreAdapter would store the fixed settings
@@ -501,7 +499,7 @@ Public Class TNetSet
             CurrentSubKey = CurrentRegistry.OpenSubKey(Key)
             ' A missing subkey is not an error here; KeyValue stays Nothing and the Finally block
             ' records "no value".
-            If Not ((CurrentSubKey Is Nothing)) Then
+            If CurrentSubKey IsNot Nothing Then
                 ' If the value does not exist, .GetValue returns Nothing
                 KeyValue = CurrentSubKey.GetValue(ValueName)
                 CurrentSubKey.Close()

@@ -106,16 +106,16 @@ Public Class TNetwork
             Dim IPnum As Integer = 0
             Try
                 Dim userToken As String = e.UserState.ToString
-                Dim words() As String = userToken.Split(CType(".", Char))
+                Dim words() As String = userToken.Split("."c)
                 IPnum = Convert.ToInt16(words(3))
                 ResponseCount += 1
                 Dim TripTime As String = e.Reply.RoundtripTime
                 If e.Reply.Status = Net.NetworkInformation.IPStatus.Success Then
-                    TNetwork.Add(ResponseCount.ToString & " " & e.UserState.ToString & " " & IPnum.ToString & " " & TripTime & " " & "True" & Chr(13) + Chr(10))
+                    TNetwork.Add(ResponseCount.ToString & " " & e.UserState.ToString & " " & IPnum.ToString & " " & TripTime & " " & "True" & vbCrLf)
                     TNetwork.Device(IPnum).PingReply = True
                     TNetwork.Device(IPnum).PingTime = TripTime
                 Else
-                    TNetwork.Add(ResponseCount.ToString & " " & e.UserState.ToString & " " & IPnum.ToString & " " & TripTime & " " & "False" & Chr(13) + Chr(10))
+                    TNetwork.Add(ResponseCount.ToString & " " & e.UserState.ToString & " " & IPnum.ToString & " " & TripTime & " " & "False" & vbCrLf)
                     TNetwork.Device(IPnum).PingReply = False
                     TNetwork.Device(IPnum).PingTime = TripTime
                 End If
@@ -163,9 +163,9 @@ Public Class TNetwork
             Do While Ping.Done = False
                 Application.DoEvents()
             Loop
-            Add("Pings done" & Chr(13) + Chr(10))
+            Add("Pings done" & vbCrLf)
         Catch ex As Exception
-            MsgBox("EXCEPTION - Ping Request " & ex.ToString & Chr(13) + Chr(10))
+            MsgBox("EXCEPTION - Ping Request " & ex.ToString & vbCrLf)
         End Try
     End Sub
 #End Region
@@ -272,7 +272,7 @@ Public Class TNetwork
                 Me.Update()
                 Me.Cursor = Cursors.Default
             Else
-                MsgBox("Tel " & station & Chr(13) + Chr(10) & " Not Available")
+                MsgBox("Tel " & station & vbCrLf & " Not Available")
             End If
         Catch ex As Exception
             MsgBox("Tel " & station & " info unavilable")
@@ -295,7 +295,7 @@ Public Class TNetwork
                 Channel.Text = Radio.Channel24(IP)
                 Me.Cursor = Cursors.Default
             Else
-                MsgBox("Radio " & station & " Not Available" & Chr(13) + Chr(10))
+                MsgBox("Radio " & station & " Not Available" & vbCrLf)
                 Exit Sub
             End If
             Me.Update()

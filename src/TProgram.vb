@@ -251,14 +251,12 @@ Public Class TProgram
 #Region "ZL-24GX Radio"
     ''' <summary>
     ''' The login password depends on where the radio answers: the factory address uses the factory
-    ''' password, and any other address uses Pass24. The same password is used for all three logins,
-    ''' so the password change to Pass24 must stay last.
+    ''' password, and any other address uses CompexPass24. The same password is used for all three
+    ''' logins, so the password change to CompexPass24 must stay last.
     ''' </summary>
     Private Sub ConfigRadio()
 
         Dim Compex As New TCompexZipLine()
-        Dim Pass As String = CompexPass
-        Dim Pass24 As String = CompexPass24
 
 
         TUtilZipLine24.Log.Add(">Config Radio" & vbCrLf)
@@ -269,9 +267,9 @@ Public Class TProgram
         Dim RadioPassword As String
         If RadioIP <> "0" Then
             If RadioIP = CompexIP Then
-                RadioPassword = Pass
+                RadioPassword = CompexPass
             Else
-                RadioPassword = Pass24
+                RadioPassword = CompexPass24
             End If
             Compex.Login(RadioIP, RadioPassword)
 
@@ -293,7 +291,7 @@ Public Class TProgram
 
             RadioIP = Compex.IP
             Compex.Login(RadioIP, RadioPassword)
-            Compex.Password(RadioIP) = Pass24
+            Compex.Password(RadioIP) = CompexPass24
 
         Else
             Beep()

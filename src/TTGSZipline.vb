@@ -58,10 +58,8 @@ Public Class TTGSZipline
     End Sub
 
     Private Sub StatusLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStatusLine.Click
-        Dim tmp_str As String
-        tmp_str = GS.StatusLine
         ' Each status reading becomes one log entry ending in vbCrLf.
-        TUtilZipLine24.Log.Add(tmp_str + vbCrLf)
+        TUtilZipLine24.Log.Add(GS.StatusLine + vbCrLf)
     End Sub
 
     Private Sub ConnectPhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonConnectPhone.Click
@@ -69,9 +67,7 @@ Public Class TTGSZipline
     End Sub
 
     Private Sub StatusPhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStatusPhone.Click
-        Dim tmp_str As String
-        tmp_str = GS.StatusPhone
-        TUtilZipLine24.Log.Add(tmp_str + vbCrLf)
+        TUtilZipLine24.Log.Add(GS.StatusPhone + vbCrLf)
     End Sub
 
 End Class

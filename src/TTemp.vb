@@ -10,11 +10,6 @@ Public Class TTemp
 
     Private Sub TTemp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim Ip() As String = New String() {"1.1.1.250", "192.168.2.250", "192.168.168.250"}
-        Dim Mask() As String = New String() {"255.255.255.0", "255.255.255.0", "255.255.255.0"}
-        Dim Gateway As String = "1.1.1.250"
-        Dim DNS() As String = New String() {""}
-
         Try
 
         Catch ex As Exception

@@ -106,16 +106,16 @@ Public Class TUtilZipLine24
 
     Private Sub CheckUnloadNetworkConnection()
         NetSet.PickAdapter()
-        Dim retval As String = 4
-        ' retval starts at 4 (DialogResult.Retry) so the loop is entered whenever
-        ' NetConnectionStatus is not 2. Cancel returns 2 and ends it.
-        Do While retval = 4 And NetSet.NetCfg.NetConnectionStatus <> 2
+        Dim retval As String = vbRetry
+        ' retval starts at Retry so the loop is entered whenever NetConnectionStatus is not 2.
+        ' Cancel ends it.
+        Do While retval = vbRetry And NetSet.NetCfg.NetConnectionStatus <> 2
             Me.Update()
             ' Me.Update repaints the form before the modal box blocks the thread.
             retval = MessageBox.Show("     Plug in network" & vbNewLine & "    cable to continue!", ProgramName & " " & ProgramVersion, MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.ServiceNotification)
             NetSet.PickAdapter()
         Loop
-        If retval = 2 Then
+        If retval = vbCancel Then
             retval = MessageBox.Show("         Network settings" & vbNewLine & "may not be restored properly!", ProgramName & " " & ProgramVersion, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.ServiceNotification)
         End If
     End Sub

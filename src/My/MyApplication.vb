@@ -28,7 +28,7 @@ Namespace My
                    Netset.NetCfg.NetConnectionStatus <> 2
 
                 ' Screen for IPAddress to show adapter
-                Msg = "Connect ethernet port" & Chr(13) & Chr(10) & _
+                Msg = "Connect ethernet port" & vbCrLf & _
                       "to device or network!"
                 DialogR = MessageBox.Show(Msg, _
                     Version, MessageBoxButtons.RetryCancel, _
